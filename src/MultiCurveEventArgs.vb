@@ -1,0 +1,10 @@
+''' <summary>
+''' Carries the one curve an event refers to.
+''' </summary>
+Public Class MultiCurveEventArgs
+    Inherits EventArgs
+    Public Curve As IVCurve
+    Public Sub New(ByVal crv As IVCurve)
+        Curve = crv
+    End Sub
+End Class
