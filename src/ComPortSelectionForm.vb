@@ -25,7 +25,7 @@ Public Class ComPortSelectionForm : Inherits Form : Implements IHighContrastMode
     ''' </summary>
     Private m_ComPort As Integer = 1
 
-    Private m_Tracer As CurveTracer.CurveTracer
+    Private m_Tracer As CurveTracer
 
     Private m_IsHighContrastMode As Boolean = False
     Private m_ControlHelper As New ControlHelper
@@ -57,11 +57,11 @@ Public Class ComPortSelectionForm : Inherits Form : Implements IHighContrastMode
         End Set
     End Property
 
-    Public Property Tracer() As CurveTracer.CurveTracer
+    Public Property Tracer() As CurveTracer
         Get
             Return m_Tracer
         End Get
-        Set(ByVal value As CurveTracer.CurveTracer)
+        Set(ByVal value As CurveTracer)
             m_Tracer = value
         End Set
     End Property
@@ -298,6 +298,6 @@ Public Class ComPortSelectionForm : Inherits Form : Implements IHighContrastMode
     End Sub
 
     Private Sub butHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butHelp.Click
-        OpenHelpTopic(Me, "html\com_port.htm")
+        IvpcHelp.OpenHelpTopic(Me, "html\com_port.htm")
     End Sub
 End Class

@@ -15,12 +15,12 @@
     ''' USB and COM 1 match the dialog's own defaults. The port number is within the dialog's 1 to
     ''' 15 range.
     ''' </summary>
-    Private Const DEFAULT_PORT_TYPE As CurveTracer.CommPort.Connection_Type = CurveTracer.CommPort.Connection_Type.FTDI_USB
+    Private Const DEFAULT_PORT_TYPE As CommPort.Connection_Type = CommPort.Connection_Type.FTDI_USB
     Private Const DEFAULT_COM_PORT_NUMBER As Integer = 1
     Private Const DEFAULT_LAST_FILE As String = ""
 
     Private m_RecentWorksheetFiles As List(Of String)
-    Private m_PortType As CurveTracer.CommPort.Connection_Type
+    Private m_PortType As CommPort.Connection_Type
     Private m_ComPortNumber As Integer
     Private m_LastFile As String
 
@@ -48,11 +48,11 @@
 
 #Region " Properties "
 
-    Public Property PortType() As CurveTracer.CommPort.Connection_Type
+    Public Property PortType() As CommPort.Connection_Type
         Get
             Return m_PortType
         End Get
-        Set(ByVal value As CurveTracer.CommPort.Connection_Type)
+        Set(ByVal value As CommPort.Connection_Type)
             m_PortType = value
         End Set
     End Property

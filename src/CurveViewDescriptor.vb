@@ -67,7 +67,7 @@ Public Class CurveViewDescriptor
     End Sub
 
     Public Function Clone() As CurveViewDescriptor
-        Return CloneObject(Me)
+        Return Cloner.CloneObject(Me)
     End Function
     ''' <summary>
     ''' The explicit ICloneable member routes to the typed Clone, so both paths produce the same

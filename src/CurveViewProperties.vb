@@ -60,7 +60,7 @@ Public Class CurveViewProperties
     End Sub
 
     Public Function Clone() As CurveViewProperties
-        Return CloneObject(Me)
+        Return Cloner.CloneObject(Me)
     End Function
 
     Private Sub NotifyPropertyChanged(ByVal info As String)

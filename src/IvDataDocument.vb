@@ -237,7 +237,7 @@ Public Class IvDataDocument
     <Xml.Serialization.XmlIgnore()> _
     Public ReadOnly Property UnfiledCatNum() As Integer
         Get
-            Return (CategoryEntry.UNFILED_CATEGORY_NUMBER)
+            Return (CategoryEntry.UNFILED_CAT_NUM)
         End Get
     End Property
 
@@ -351,7 +351,7 @@ Public Class IvDataDocument
         End If
 
         ' Make sure the Unfiled Category is present
-        If Me.Categories.FindByNumber(CategoryEntry.UNFILED_CATEGORY_NUMBER) Is Nothing Then
+        If Me.Categories.FindByNumber(CategoryEntry.UNFILED_CAT_NUM) Is Nothing Then
             Me.Categories.Add(CategoryEntry.CreateUnfiledCategory)
         End If
     End Sub
@@ -370,7 +370,7 @@ Public Class IvDataDocument
 
             ' Check that curves category is still present
             If Me.Categories.FindByNumber(AutoFillSetup.CategoryNumber) Is Nothing Then
-                AutoFillSetup.CategoryNumber = CategoryEntry.UNFILED_CATEGORY_NUMBER
+                AutoFillSetup.CategoryNumber = CategoryEntry.UNFILED_CAT_NUM
             End If
         Next
 
@@ -396,7 +396,7 @@ Public Class IvDataDocument
 
             ' Check that curves category is still present
             If Me.Categories.FindByNumber(curveEntry.CategoryNumber) Is Nothing Then
-                curveEntry.CategoryNumber = CategoryEntry.UNFILED_CATEGORY_NUMBER
+                curveEntry.CategoryNumber = CategoryEntry.UNFILED_CAT_NUM
             End If
         Next
 
@@ -836,7 +836,7 @@ Public Class IvDataDocument
         ' to the "Unfiled" category
         If sourceCurve.DataDocument IsNot Me Then
             newCurve.DataDocument = Me
-            newCurve.CategoryNumber = CategoryEntry.UNFILED_CATEGORY_NUMBER
+            newCurve.CategoryNumber = CategoryEntry.UNFILED_CAT_NUM
         End If
 
         ' Add the Curve to our list of curves
@@ -963,13 +963,13 @@ Public Class IvDataDocument
     Public Function GetCatNum(ByVal name As String) As Integer
         Dim entry As CategoryEntry = Me.Categories.FindByName(name)
         If entry IsNot Nothing Then Return entry.Number
-        Return CategoryEntry.UNFILED_CATEGORY_NUMBER
+        Return CategoryEntry.UNFILED_CAT_NUM
     End Function
     Public Function GetLastCurveUsingCategory(ByVal categoryName As String) As IVCurve
         Dim retCurve As IVCurve = Nothing
         Dim catNum As Integer = Me.GetCatNum(categoryName)
 
-        If catNum = -1 Then catNum = CategoryEntry.UNFILED_CATEGORY_NUMBER
+        If catNum = -1 Then catNum = CategoryEntry.UNFILED_CAT_NUM
         Try
             Dim LastDateTime As DateTime = Date.MinValue
 
@@ -1009,11 +1009,11 @@ Public Class IvDataDocument
         If e.ListChangedType <> System.ComponentModel.ListChangedType.ItemDeleted Then Return
 
         For Each ivr As IVCurve In Curves
-            If Categories.FindByNumber(ivr.CategoryNumber) Is Nothing Then ivr.CategoryNumber = CategoryEntry.UNFILED_CATEGORY_NUMBER
+            If Categories.FindByNumber(ivr.CategoryNumber) Is Nothing Then ivr.CategoryNumber = CategoryEntry.UNFILED_CAT_NUM
         Next
         For Each autoFill As AutoFillSetup In AutoFillSetups
             If Categories.FindByNumber(autoFill.CategoryNumber) Is Nothing Then
-                autoFill.CategoryNumber = CategoryEntry.UNFILED_CATEGORY_NUMBER
+                autoFill.CategoryNumber = CategoryEntry.UNFILED_CAT_NUM
             End If
         Next
     End Sub

@@ -8,3 +8,13 @@ Public Class MultiCurveEventArgs
         Curve = crv
     End Sub
 End Class
+
+''' <summary>
+''' Raised by MultiPlot, which sets Curve after construction.
+''' </summary>
+Public Class MultiPlotEventArgs
+    Inherits MultiCurveEventArgs
+    Public Sub New()
+        MyBase.New(Nothing)
+    End Sub
+End Class

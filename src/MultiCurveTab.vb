@@ -69,6 +69,25 @@ Public Class MultiCurveTab : Inherits System.Windows.Forms.TabPage
         Me.Controls.Add(m_MultiCurveCtl)
     End Sub
 
+    ''' <summary>
+    ''' Reopens a saved multi-plot: its curves are found by ID in the document, and IDs no longer there
+    ''' are skipped.
+    ''' </summary>
+    Public Sub New(ByRef dataDoc As IvDataDocument, ByVal desc As MultiCurveViewDescriptor)
+        Me.New(dataDoc, desc.ViewProperties, FindCurves(dataDoc, desc.CurveID_List))
+        Me.Text = desc.Name
+        Me.MultiCurveControl.MultiPlot.Title = desc.MultiPlotTitle
+    End Sub
+
+    Private Shared Function FindCurves(ByVal dataDoc As IvDataDocument, ByVal curveIDs As List(Of Integer)) As CurveList
+        Dim curves As New CurveList
+        For Each id As Integer In curveIDs
+            Dim crv As IVCurve = dataDoc.Curves.FindCurve(id)
+            If crv IsNot Nothing Then curves.Add(crv)
+        Next
+        Return curves
+    End Function
+
     Public Function GetViewDescriptor() As MultiCurveViewDescriptor
         Dim viewDescrip As New MultiCurveViewDescriptor
         viewDescrip.Name = Me.Text
