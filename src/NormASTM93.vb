@@ -109,8 +109,9 @@ Imports System.Math
     ''' <remarks>This object is created by the Normalize Class object.</remarks>
     Public Sub New()
         Me.Name = "<Enter New ASTM-93 Name>"
-        ' Only the stored Isc flag is reset here; InterpolateIsc is not overridden in this class.
+        ' InterpolateIsc is not overridden in this class; Voc interpolation is not allowed.
         Me.m_InterpolateIsc = False
+        Me.m_InterpolateVoc = False
     End Sub
 
     ''' <summary>
@@ -144,7 +145,7 @@ Imports System.Math
             newPair.Amps = ivPoint.Amps + nomCurrent
             ' Beta is added here as volts per degree and is not scaled by Voc. Both the Rs and K
             ' terms depend on the point's current, so the voltage shift grows with current.
-            volts = (Me.Beta * (Tref - temp)) - (nomCurrent * Me.m_WorkingSeriesResistance) - (nomVoltage * ivPoint.Amps * (Tref - temp))
+            volts = (Me.Beta * (Tref - temp)) - (nomCurrent * Me.m_WorkingSeriesResistance) - (nomVoltage * newPair.Amps * (Tref - temp))
             newPair.Volts = ivPoint.Volts + volts
             astmList.Add(newPair)
         Next

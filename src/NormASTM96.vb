@@ -203,9 +203,7 @@ Imports System.Math
 
         ' write name of method
         writer.WriteElementString("Name", Me.Name)
-        ' This is the same Method text that NormASTM93 writes, so in the XML the two differ only
-        ' by the Name element and the set of coefficients.
-        writer.WriteElementString("Method", "ASTM-E1036-93")
+        writer.WriteElementString("Method", "ASTM-E1036-96")
 
         'write equations
         Dim eq As String = "Io = I * (Eo/E) / (1 + Alpha_E * T - Alpha_Eo * To )" & vbCrLf

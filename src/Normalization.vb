@@ -283,7 +283,7 @@ Imports System.Text
         Dim normPoints As New List(Of CurveTracer.IVpair)
 
         'estimate the series resistance if not already done 
-        m_WorkingSeriesResistance = EstimateSeriesResistance(source)
+        m_WorkingSeriesResistance = If(SeriesResistance < 0, EstimateSeriesResistance(source), SeriesResistance)
 
         irrad = GetIrrad(source)
 

@@ -186,6 +186,7 @@ Public Class Pyranometer
                 SerialNumber = ""
                 Name = "None"
             End If
+            m_IsNone = value
 
             NotifyPropertyChanged("IsNone")
         End Set
