@@ -178,6 +178,8 @@ Public Class AutoFillSettingsForm
             ' yet in the list.
             AutoFillSetups.Add(autoSetup)
             CurrentAutoSetup = autoSetup
+            ' Mono raises no CurrentItemChanged when the first setup is added.
+            UpdateUnboundControls()
         End If
     End Sub
 

@@ -95,6 +95,7 @@ Public Class PyranometerSetupForm
         grdPyra.AllowUserToDeleteRows = False
         grdPyra.AllowUserToResizeRows = False
         grdPyra.AllowUserToOrderColumns = True
+        grdPyra.AutoGenerateColumns = False
 
         Dim _ColID As New DataGridViewTextBoxColumn
         With _ColID
