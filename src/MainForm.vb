@@ -832,6 +832,8 @@ Public Class MainForm
             End If
             PrintDocument1.DefaultPageSettings = ActiveWorksheet.Properties.PageSettings
             PrintDocument1.PrinterSettings = ActiveWorksheet.Properties.PageSettings.PrinterSettings
+            ' Under Mono a preview leaves its own controller on the document.
+            PrintDocument1.PrintController = New PrintControllerWithStatusDialog(New Printing.StandardPrintController)
             PrintDialog1.Document = PrintDocument1
             PrintDialog1.AllowSomePages = False
             PrintDialog1.AllowSelection = True
@@ -1441,6 +1443,12 @@ Partial Public Class MainForm
     Private Sub PrintDocument1_EndPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.EndPrint
         '--------------------------------------------------------------------------------
         ActiveWorksheet.EndPrint(sender, e)
+    End Sub
+    ''' <summary>
+    ''' Mono gives each page a plain PageSettings copy, so the worksheet's own settings are handed on.
+    ''' </summary>
+    Private Sub PrintDocument1_QueryPageSettings(ByVal sender As Object, ByVal e As System.Drawing.Printing.QueryPageSettingsEventArgs) Handles PrintDocument1.QueryPageSettings
+        e.PageSettings = PrintDocument1.DefaultPageSettings
     End Sub
 End Class
 #End Region

@@ -323,6 +323,30 @@ Partial Public Class MultiCurveViewControl
         End If
     End Sub
 
+    ''' <summary>
+    ''' The first page has the overlaid plot, in the top half when the page settings ask for the
+    ''' curve grid below it. Grid rows that do not fit go on to the next pages.
+    ''' </summary>
+    Public Sub PrintMultiPlot(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        Dim printGrid As Boolean = CType(e.PageSettings, IVPC_PageSettings).PrintGrid
+        Dim gridBounds As Rectangle = e.MarginBounds
+        ' The grid has no rows left over only on the first page of a job.
+        If Not DataGrid.HasMoreRowsToDraw Then
+            Dim plotBounds As Rectangle = e.MarginBounds
+            If printGrid Then plotBounds.Height = CInt(plotBounds.Height / 2)
+            Dim used As Rectangle = SingleCurvePrinter.PrintCurvePlot(MultiPlot, plotBounds, e)
+            gridBounds.Y = used.Bottom
+            gridBounds.Height = e.MarginBounds.Bottom - used.Bottom
+            DataGrid.ResetDraw()
+        End If
+        If printGrid Then
+            Dim headerBrush As Brush = Brushes.Black
+            If e.PageSettings.Color Then headerBrush = Brushes.DarkBlue
+            DataGrid.DrawDataGrid(e.Graphics, gridBounds, 0, -1, True, ContentAlignment.TopLeft, False, headerBrush, Brushes.Black)
+            e.HasMorePages = DataGrid.HasMoreRowsToDraw
+        End If
+    End Sub
+
     Public Sub EndPrint(ByVal e As System.Drawing.Printing.PrintEventArgs)
     End Sub
 

@@ -54,6 +54,9 @@ Public Class MyPrintPreviewDialog
 
       ' Document must be set before the form loads or Setup is raised; assigning it later does not
       ' reach the current preview.
+      ' Under Mono the preview renders only through a controller it sets itself, which it skips
+      ' when an earlier job left a status-dialog controller on the document.
+      m_document.PrintController = New StandardPrintController
       previewControl.Document = m_document
       previewControl.UseAntiAlias = True
       previewControl.StartPage = 0
