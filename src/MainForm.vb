@@ -1438,6 +1438,12 @@ Partial Public Class MainForm
     End Sub
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         '--------------------------------------------------------------------------------
+        ' Mono's printer graphics place text in points whatever the page unit, so a printed page is
+        ' drawn in points scaled to hundredths of an inch (its text then prints at 0.72 of its size).
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not PrintDocument1.PrintController.IsPreview Then
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            e.Graphics.Transform = New Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
+        End If
         ActiveWorksheet.PrintPage(sender, e)
     End Sub
     Private Sub PrintDocument1_EndPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.EndPrint
