@@ -832,6 +832,8 @@ Public Class MainForm
             End If
             PrintDocument1.DefaultPageSettings = ActiveWorksheet.Properties.PageSettings
             PrintDocument1.PrinterSettings = ActiveWorksheet.Properties.PageSettings.PrinterSettings
+            ' Under Mono a preview leaves its own controller on the document.
+            PrintDocument1.PrintController = New PrintControllerWithStatusDialog(New Printing.StandardPrintController)
             PrintDialog1.Document = PrintDocument1
             PrintDialog1.AllowSomePages = False
             PrintDialog1.AllowSelection = True
@@ -1436,11 +1438,23 @@ Partial Public Class MainForm
     End Sub
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         '--------------------------------------------------------------------------------
+        ' Mono's printer graphics place text in points whatever the page unit, so a printed page is
+        ' drawn in points scaled to hundredths of an inch (its text then prints at 0.72 of its size).
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not PrintDocument1.PrintController.IsPreview Then
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            e.Graphics.Transform = New Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
+        End If
         ActiveWorksheet.PrintPage(sender, e)
     End Sub
     Private Sub PrintDocument1_EndPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.EndPrint
         '--------------------------------------------------------------------------------
         ActiveWorksheet.EndPrint(sender, e)
+    End Sub
+    ''' <summary>
+    ''' Mono gives each page a plain PageSettings copy, so the worksheet's own settings are handed on.
+    ''' </summary>
+    Private Sub PrintDocument1_QueryPageSettings(ByVal sender As Object, ByVal e As System.Drawing.Printing.QueryPageSettingsEventArgs) Handles PrintDocument1.QueryPageSettings
+        e.PageSettings = PrintDocument1.DefaultPageSettings
     End Sub
 End Class
 #End Region
