@@ -347,8 +347,8 @@ Public Class ExceptionHandler
 
     Private Shared Sub WriteLogEntry(ByVal entry As String, ByVal path As String)
         ' Append mode creates the file on first use and adds to it after that. Nothing here trims
-        ' it. The AppData folder must already exist, because StreamWriter does not create
-        ' directories.
+        ' it. StreamWriter does not create directories, so the AppData folder is made first.
+        System.IO.Directory.CreateDirectory(MainForm.AppDataDirectory)
         Dim SW As New System.IO.StreamWriter(path, True)
         SW.Write(entry)
         SW.Flush()
