@@ -98,3 +98,25 @@ Public Class DataGridViewYesNoColumn
     End Sub
 
 End Class
+
+''' <summary>
+''' Shows a Boolean value as Yes or No. Other values, Nothing included, are formatted as usual.
+''' </summary>
+Public Class DataGridViewYesNoCell
+    Inherits DataGridViewTextBoxCell
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    Protected Overrides Function GetFormattedValue(ByVal value As Object, ByVal rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, _
+            ByVal valueTypeConverter As TypeConverter, ByVal formattedValueTypeConverter As TypeConverter, _
+            ByVal context As DataGridViewDataErrorContexts) As Object
+        If TypeOf value Is Boolean Then
+            If CBool(value) Then Return "Yes"
+            Return "No"
+        End If
+        Return MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
+    End Function
+
+End Class

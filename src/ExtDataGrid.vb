@@ -502,17 +502,12 @@ Public Class ExtDataGrid
 
         Dim dgc As DataGridViewColumn
 
-        ' GetFirstColumn and GetNextColumn follow display order, so the list matches what the user
-        ' sees, not the collection order.
-        dgc = Columns.GetFirstColumn(DataGridViewElementStates.Visible)
-        If dgc Is Nothing Then Return lOut
-        lOut.Add(dgc)
-
-        Do
-            dgc = Columns.GetNextColumn(dgc, DataGridViewElementStates.Visible, DataGridViewElementStates.None)
-            If dgc Is Nothing Then Exit Do
-            lOut.Add(dgc)
-        Loop
+        ' Sorted by DisplayIndex, so the list matches what the user sees, not the collection order.
+        ' (Mono's GetFirstColumn and GetNextColumn always return Nothing.)
+        For Each dgc In Columns
+            If dgc.Visible Then lOut.Add(dgc)
+        Next
+        lOut.Sort(Function(a, b) a.DisplayIndex.CompareTo(b.DisplayIndex))
 
         Return lOut
 

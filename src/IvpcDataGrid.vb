@@ -238,7 +238,7 @@ Partial Public Class IvpcDataGrid
             Dim mousePosition As System.Windows.Forms.DataGridViewHitTestType = HitTest(X, Y).Type
 
             'If we right clicked on the column header show the hide/show menu
-            If mousePosition = Windows.Forms.DataGridViewHitTestType.ColumnHeader Then
+            If mousePosition = Windows.Forms.DataGridViewHitTestType.ColumnHeader AndAlso SelectionColumnIndex >= 0 Then
                 UpdateHideShowContextMenu()
                 Me.ContextMenuStrip = cmsVisibleColumns
             ElseIf (mousePosition = Windows.Forms.DataGridViewHitTestType.Cell) Or _
@@ -264,6 +264,17 @@ Partial Public Class IvpcDataGrid
         End If
         ' Called last so base handling sees the ContextMenuStrip chosen above.
         MyBase.OnMouseDown(e)
+    End Sub
+
+    ''' <summary>
+    ''' Creates a grid with no document and no columns; FormatGrid adds the curve columns. The
+    ''' show/hide menu is filled by UpdateHideShowContextMenu; the aux menu is replaced through AuxContextMenu.
+    ''' </summary>
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+        cmsVisibleColumns = New ContextMenuStrip
+        cmsAuxContextMenu = New ContextMenuStrip
     End Sub
 
     ''' <summary>
@@ -362,7 +373,7 @@ Partial Public Class IvpcDataGrid
 
         Dim subSysColumn As New DataGridViewTextBoxColumn
         subSysColumn.Name = COL_NAME_SUBSYS
-        subSysColumn.DataPropertyName = COL_NAME_SUBSYS
+        subSysColumn.DataPropertyName = "Subsys"
         subSysColumn.DefaultCellStyle.NullValue = " "
         subSysColumn.HeaderText = HDR_TXT_SUBSYS
         subSysColumn.ReadOnly = True
@@ -947,7 +958,7 @@ Partial Public Class IvpcDataGrid
         Next
     End Sub
 
-    Private Sub IvpcDataGrid_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.CurrentCellDirtyStateChanged
+    Private Sub IvpcDataGrid_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.CurrentCellDirtyStateChanged, Me.CellContentClick
         'Make sure cell value committed before doing anything else
         'This is crucial to updating the checkboxes.
 

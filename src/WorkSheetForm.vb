@@ -1256,7 +1256,7 @@ Public Class WorkSheetForm
             Case WorksheetState.MultiCurve
                 CType(tabSheet.SelectedTab, MultiCurveTab).MultiCurveControl.SetProperties(Properties.MultiCurveViewProperties)
             Case WorksheetState.DataList
-                CType(tabSheet.SelectedTab, DataListTab).DataListControl.SetProperties(Properties.CurveListViewProperties)
+                CType(tabSheet.SelectedTab, DataListTab).DataListControl.SetProperties(Properties.DatalistProperties)
         End Select
     End Sub
 
