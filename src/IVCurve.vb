@@ -389,7 +389,7 @@ Imports System.Xml
         ElseIf (parts.Length = 1) Then
             device = ""
         Else
-            device = Trim(line.Replace(parts(0), ""))
+            device = Trim(line.Substring(parts(0).Length))
         End If
 
         Select Case parts(0)
@@ -456,7 +456,7 @@ Imports System.Xml
                 Me.FillFactor = Val(device)
 
             Case "N"
-                Me.Notes = device + vbCrLf
+                Me.Notes = If(Me.Notes.Length > 0, Me.Notes + vbCrLf, "") + device
 
             Case "A"
                 ' A and G lines must hold three numbers after the code. With fewer, indexing parts

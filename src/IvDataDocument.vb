@@ -477,6 +477,7 @@ Public Class IvDataDocument
                     ' Add the new IVA Curve to the List and raise the CurveImported event
                     retList.Add(ivr)
                     RaiseEvent CurveImported(Me, New ImportCurvesEventArgs(ivr, -1, -1))
+                    ivr = Nothing
                 Else
                     Throw New Exception("Unable to import IV curve file """ & filename & """.")
                 End If
@@ -485,7 +486,7 @@ Public Class IvDataDocument
             Dim handler As New ExceptionHandler
             Dim result As DialogResult = handler.LogExceptionWithUserResponse(ex)
 
-            ' Remove the Last Curve that was imported.
+            ' Remove the curve whose record failed to import.
             If ivr IsNot Nothing Then DeleteCurve(ivr)
         Finally
             If Not (fs Is Nothing) Then fs.Close()
@@ -563,6 +564,8 @@ Public Class IvDataDocument
                 Loop
                 reader.Close()
             Catch ex As Exception
+                ' Take out the curve the error cut short
+                If importCount < retList.Count Then DeleteCurve(xmlCurve) : retList.Remove(xmlCurve)
                 Dim AbortText As String
                 AbortText = "XML Data Error. Not all curves were imported." & vbCrLf
                 AbortText = AbortText & "First " & importCount.ToString & " IV curves were imported before the error."
@@ -672,7 +675,7 @@ Public Class IvDataDocument
 
         ' If There are multiple IV Curves, use a file name
         ' Sequencer to avoid overriting files.
-        If Curves.Count > 1 Then
+        If exportCurves.Count > 1 Then
             For Each ivr As IVCurve In exportCurves
                 Do
                     fileNameSeq = fileNameSeq + 1
@@ -689,7 +692,7 @@ Public Class IvDataDocument
                 Loop While System.IO.File.Exists(filename)
                 ExportIvaFile(filename, ivr)
             Next
-        ElseIf Curves.Count = 1 Then
+        ElseIf exportCurves.Count = 1 Then
 
             ' No need to use the sequence number if there is only one curve to export
             ExportIvaFile(fileBaseName, exportCurves.Item(0))
