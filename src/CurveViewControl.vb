@@ -247,28 +247,28 @@ Public Class CurveViewControl
         txtTemp2.DataBindings.Add(m_Temp2Binding)
 
         ' Time and date both bind Date_Time; TimeFormat and DateFormat each show one part of it.
-        m_TimeBinding = New Binding("Text", Curve, "Date_Time")
+        m_TimeBinding = New Binding("Text", Curve, "Date_Time", False, DataSourceUpdateMode.Never)
         txtTime.DataBindings.Add(m_TimeBinding)
 
-        m_DateBinding = New Binding("Text", Curve, "Date_Time")
+        m_DateBinding = New Binding("Text", Curve, "Date_Time", False, DataSourceUpdateMode.Never)
         txtDate.DataBindings.Add(m_DateBinding)
 
-        m_FillFactorBinding = New Binding("Text", Curve, "FillFactor")
+        m_FillFactorBinding = New Binding("Text", Curve, "FillFactor", False, DataSourceUpdateMode.Never)
         txtFillFactor.DataBindings.Add(m_FillFactorBinding)
 
-        m_VocBinding = New Binding("Text", Curve, "Voc")
+        m_VocBinding = New Binding("Text", Curve, "Voc", False, DataSourceUpdateMode.Never)
         txtVoc.DataBindings.Add(m_VocBinding)
 
-        m_IscBinding = New Binding("Text", Curve, "Isc")
+        m_IscBinding = New Binding("Text", Curve, "Isc", False, DataSourceUpdateMode.Never)
         txtIsc.DataBindings.Add(m_IscBinding)
 
-        m_PowerBinding = New Binding("Text", Curve, "PeakPower")
+        m_PowerBinding = New Binding("Text", Curve, "PeakPower", False, DataSourceUpdateMode.Never)
         txtPower.DataBindings.Add(m_PowerBinding)
 
-        m_VpeakBinding = New Binding("Text", Curve, "Vpeak")
+        m_VpeakBinding = New Binding("Text", Curve, "Vpeak", False, DataSourceUpdateMode.Never)
         txtVpeak.DataBindings.Add(m_VpeakBinding)
 
-        m_IpeakBinding = New Binding("Text", Curve, "Ipeak")
+        m_IpeakBinding = New Binding("Text", Curve, "Ipeak", False, DataSourceUpdateMode.Never)
         txtIpeak.DataBindings.Add(m_IpeakBinding)
 
         ' OnPropertyChanged writes the checkbox state as soon as it changes, which redraws the
@@ -375,6 +375,11 @@ Public Class CurveViewControl
         txtIrrad2.ReadOnly = en
         txtTemp1.ReadOnly = en
         txtTemp2.ReadOnly = en
+        ' Read-only boxes must not write their rounded text back when validated.
+        txtIrrad1.CausesValidation = Not en
+        txtIrrad2.CausesValidation = Not en
+        txtTemp1.CausesValidation = Not en
+        txtTemp2.CausesValidation = Not en
     End Sub
 
     ''' <summary>
