@@ -134,7 +134,7 @@
     End Sub
 
     ''' <summary>
-    ''' Margins, orientation and paper come back only if they were saved; otherwise the current
+    ''' Margins, orientation and paper come back only if they were saved and a printer is there; otherwise the current
     ''' printer's defaults stay.
     ''' </summary>
     Protected Sub New(ByVal info As Runtime.Serialization.SerializationInfo, ByVal context As Runtime.Serialization.StreamingContext)
@@ -149,7 +149,7 @@
         m_NumCurvesDown = info.GetInt32("NumCurvesDown")
         m_PrintAs = CType(info.GetInt32("PrintAs"), WhatToPrint)
         m_PrintRange = CType(info.GetInt32("PrintRange"), CurveRangeToPrint)
-        If info.GetBoolean("HasPage") Then
+        If info.GetBoolean("HasPage") AndAlso PrinterSettings.IsValid Then
             Margins = New Printing.Margins(info.GetInt32("Left"), info.GetInt32("Right"), info.GetInt32("Top"), info.GetInt32("Bottom"))
             Landscape = info.GetBoolean("Landscape")
             PaperSize = New Printing.PaperSize(info.GetString("PaperName"), info.GetInt32("PaperWidth"), info.GetInt32("PaperHeight"))
