@@ -1,0 +1,105 @@
+''' <summary>
+''' Jobs 2, 3 and 4: worksheet files, import and export, as MainForm joins IvDataDocument,
+''' WorkSheetForm and ImportForm.
+''' </summary>
+Public Class FileTests
+    Private Shared Function ImportCurve() As IvDataDocument
+        Dim doc As New IvDataDocument
+        doc.ImportIvaData(WriteSample(ONE_IVA, ".iva"))
+        Return doc
+    End Function
+
+    Private Shared Sub AssertSameCurve(ByVal expected As IVCurve, ByVal actual As IVCurve)
+        Assert.Equal(expected.Name, actual.Name)
+        Assert.Equal(expected.Isc, actual.Isc, 9)
+        Assert.Equal(expected.Voc, actual.Voc, 9)
+        Assert.Equal(expected.PeakPower, actual.PeakPower, 9)
+        Assert.Equal(expected.Temp1.Value, actual.Temp1.Value, 9)
+        Assert.Equal(expected.Irrad1.Value, actual.Irrad1.Value, 9)
+        Assert.Equal(expected.Notes, actual.Notes)
+        Assert.Equal(expected.NumPoints, actual.NumPoints)
+    End Sub
+
+    <Fact>
+    Public Sub ImportFormCountsEveryCurveOfEveryFile()
+        NewAppDataFolder()
+        Dim frm As New ImportForm
+        frm.DataDocument = New IvDataDocument
+        frm.FileNames = {WriteSample(ONE_IVA, ".iva"), WriteSample(TWO_IVM, ".ivm")}
+        Dim t As New Timer With {.Interval = 3000, .Enabled = True}
+        AddHandler t.Tick, Sub() frm.Close()
+        frm.ShowDialog()
+        t.Dispose()
+        Assert.Equal(3, frm.NumCurvesImported)
+        Assert.Equal(3, frm.DataDocument.Curves.Count)
+        Dim crv As IVCurve = frm.DataDocument.Curves(0)
+        Assert.Equal("Panel One", crv.Name)
+        Assert.Equal("Module-7", crv.ModuleID)
+        Assert.Equal("Note line 1" & vbCrLf & "Note line 2", crv.Notes)
+        Assert.Equal(3, crv.NumPoints)
+    End Sub
+
+    <Fact>
+    Public Sub WorksheetSavedAndOpenedKeepsItsCurves()
+        NewAppDataFolder()
+        Dim sheet As New WorkSheetForm(ImportCurve())
+        Dim file As String = WriteSample("", ".ivd")
+        sheet.SaveAs(file)
+        sheet.Close()
+        Dim doc As IvDataDocument = IvDataDocument.Load(file)
+        Assert.Equal(1, doc.Curves.Count)
+        AssertSameCurve(ImportCurve().Curves(0), doc.Curves(0))
+    End Sub
+
+    <Theory>
+    <InlineData(IvDataDocument.ExportFileTypes.XML, ".xml")>
+    <InlineData(IvDataDocument.ExportFileTypes.IVM, ".ivm")>
+    <InlineData(IvDataDocument.ExportFileTypes.IVA, ".iva")>
+    Public Sub ExportedCurvesImportTheSame(ByVal kind As IvDataDocument.ExportFileTypes, ByVal ext As String)
+        NewAppDataFolder()
+        CopySchemaBesideRunner()
+        Dim source As IvDataDocument = ImportCurve()
+        Dim file As String = WriteSample("", ext)
+        source.Export(source.Curves, file, kind)
+        Dim back As New IvDataDocument
+        Dim curves As CurveList = If(kind = IvDataDocument.ExportFileTypes.XML, back.ImportXmlData(file), back.ImportIvaData(file))
+        Assert.Equal(1, curves.Count)
+        AssertSameCurve(source.Curves(0), curves(0))
+    End Sub
+
+    <Fact>
+    Public Sub BrokenIvaRecordKeepsTheCurvesBeforeIt()
+        NewAppDataFolder()
+        Dim doc As New IvDataDocument
+        Using boxes As New MessageBoxCloser
+            Dim curves As CurveList = doc.ImportIvaData(WriteSample(TWO_IVM.Substring(0, TWO_IVM.Length - 3), ".iva"))
+            Assert.Equal(1, curves.Count)
+        End Using
+        Assert.Equal(1, doc.Curves.Count)
+        Assert.Equal("A", doc.Curves(0).Name)
+    End Sub
+
+    <Fact>
+    Public Sub XmlFailingTheSchemaImportsNothing()
+        NewAppDataFolder()
+        CopySchemaBesideRunner()
+        Dim source As IvDataDocument = ImportCurve()
+        Dim file As String = WriteSample("", ".xml")
+        source.Export(source.Curves, file, IvDataDocument.ExportFileTypes.XML)
+        IO.File.WriteAllText(file, IO.File.ReadAllText(file).Replace("<Voc>40.2</Voc>", "<Voc>abc</Voc>"))
+        Dim doc As New IvDataDocument
+        Using boxes As New MessageBoxCloser
+            Assert.Empty(doc.ImportXmlData(file))
+            Application.DoEvents()
+        End Using
+        Assert.Empty(doc.Curves)
+    End Sub
+
+    ''' <summary>
+    ''' XML import looks for IV_Curves.xsd beside the running program, here the test runner.
+    ''' </summary>
+    Private Shared Sub CopySchemaBesideRunner()
+        Dim dest As String = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "IV_Curves.xsd")
+        If Not IO.File.Exists(dest) Then IO.File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IV_Curves.xsd"), dest)
+    End Sub
+End Class
