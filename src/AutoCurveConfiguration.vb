@@ -340,6 +340,26 @@ Partial Public Class AutoCurveConfiguration
     End Property
 #End Region
 
+    ''' <summary>
+    ''' Sets the limits to their defaults with every limit off and no auto fill. A new
+    ''' configuration is not dirty.
+    ''' </summary>
+    Private Sub InitializeValues()
+        m_AutoCountMax = DEFAULT_AUTO_MAX_COUNT
+        m_AutoIrrad1Max = DEFAULT_MAX_IRRAD
+        m_AutoIrrad1Min = DEFAULT_MIN_IRRAD
+        m_AutoIrrad2Max = DEFAULT_MAX_IRRAD
+        m_AutoIrrad2Min = DEFAULT_MIN_IRRAD
+        m_AutoTemp1Max = DEFAULT_MAX_TEMP
+        m_AutoTemp1Min = DEFAULT_MIN_TEMP
+        m_AutoTemp2Max = DEFAULT_MAX_TEMP
+        m_AutoTemp2Min = DEFAULT_MIN_TEMP
+        m_AutoFillName = NO_AUTOFILL_NAME
+        ' The setup form's minimum delay; with none its next-curve stepping never ends.
+        m_AutoDelay = New TimeSpan(0, 0, 1)
+        m_Dirty = False
+    End Sub
+
     Public Sub New()
         ' Capture the initialized default values.
         InitializeValues()

@@ -1119,7 +1119,7 @@ Public Class AutoCurveSetupForm
         Configuration.AutoIrrad2Min = Convert.ToDouble(nudIrrad2Min.Value)
     End Sub
 
-    Private Sub chkTemp1Enabled_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkTemp1Enabled_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkTemp1Enabled.CheckedChanged
         If IsUpdating Then Return
 
         ' NOTE: Do not use propagate back directly with the association 
@@ -1130,7 +1130,7 @@ Public Class AutoCurveSetupForm
         Configuration.AutoTemp1Enabled = chkTemp1Enabled.Checked
     End Sub
 
-    Private Sub nudTemp1Max_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub nudTemp1Max_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudTemp1Max.ValueChanged
         If IsUpdating Then Return
 
         ' NOTE: Do not use propagate back directly with the association 
@@ -1141,7 +1141,7 @@ Public Class AutoCurveSetupForm
         Configuration.AutoTemp1Max = Convert.ToDouble(nudTemp1Max.Value)
     End Sub
 
-    Private Sub nudTemp1Min_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub nudTemp1Min_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudTemp1Min.ValueChanged
         If IsUpdating Then Return
 
         ' NOTE: Do not use propagate back directly with the association 
@@ -1152,7 +1152,7 @@ Public Class AutoCurveSetupForm
         Configuration.AutoTemp1Min = Convert.ToDouble(nudTemp1Min.Value)
     End Sub
 
-    Private Sub chkTemp2Enabled_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkTemp2Enabled_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkTemp2Enabled.CheckedChanged
         If IsUpdating Then Return
 
         ' NOTE: Do not use propagate back directly with the association 
@@ -1163,7 +1163,7 @@ Public Class AutoCurveSetupForm
         Configuration.AutoTemp2Enabled = chkTemp2Enabled.Checked
     End Sub
 
-    Private Sub nudTemp2Max_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub nudTemp2Max_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudTemp2Max.ValueChanged
         If IsUpdating Then Return
 
         ' NOTE: Do not use propagate back directly with the association 
@@ -1174,7 +1174,7 @@ Public Class AutoCurveSetupForm
         Configuration.AutoTemp2Max = Convert.ToDouble(nudTemp2Max.Value)
     End Sub
 
-    Private Sub nudTemp2Min_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub nudTemp2Min_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudTemp2Min.ValueChanged
         If IsUpdating Then Return
 
         ' NOTE: Do not use propagate back directly with the association 

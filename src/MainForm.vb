@@ -1653,7 +1653,11 @@ Partial Public Class MainForm
 		End If
 
 		'   Adjust ToolStrip status bar to show the current data for the active worksheet
-		ToolStripManager.RevertMerge("stpStatus")
+		' Mono throws instead of returning False when nothing is merged yet.
+		Try
+			ToolStripManager.RevertMerge("stpStatus")
+		Catch ex As ArgumentNullException
+		End Try
 		If (ActiveWorksheet IsNot Nothing) Then
 			ToolStripManager.Merge(ActiveWorksheet.stpStatus, "stpStatus")
 		End If
