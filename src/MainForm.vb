@@ -898,6 +898,8 @@ Partial Public Class MainForm
         m_Splash.Refresh()
 
         InitializeComponent()
+        ' The clicks reach the hosted text box; Mono's ToolStripTextBox raises no Click of its own.
+        AddHandler tsbAutoLabel.TextBox.Click, AddressOf tsbAutoLabel_Click
 
     End Sub
     <STAThread()> Public Shared Sub Main()
@@ -1586,7 +1588,7 @@ End Class
 
 #Region "   StatusBar"
 Partial Public Class MainForm
-    Private Sub tsbAutoLabel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbAutoLabel.Click
+    Private Sub tsbAutoLabel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         '--------------------------------------------------------------------------------
         AutoCurve()
     End Sub
