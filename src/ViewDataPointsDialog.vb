@@ -131,6 +131,8 @@ Public Class ViewDataPointsDialog
             ' Rows 0-18 hold the 19 labels, row 19 is blank (together the 20 of NUM_PARAMETERS),
             ' row 20 is the Volts/Amps/Watts heading, then one row per point. Curves of 100 and
             ' 150 points give 150 + 1 + 20 = 171 rows.
+            ' The new-record row would take the last point, so it goes first.
+            grdDataGrid.AllowUserToAddRows = False
             grdDataGrid.RowCount = MaxPoints + 1 + NUM_PARAMETERS
             grdDataGrid.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             grdDataGrid.Columns(0).DefaultCellStyle.Font = FontBold

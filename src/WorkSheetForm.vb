@@ -668,6 +668,7 @@ Public Class WorkSheetForm
             Return
         End If
         Dim selTab As TabPage = tabSheet.SelectedTab
+        SelectTabAfterClose(tbPage)
         tabSheet.TabPages.Remove(tbPage)
 
         If tbPage.GetType() Is GetType(CurveTab) Then

@@ -1,3 +1,5 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs the program's forms in the test process, as a user would: a timer answers the modal
 ''' dialogs that the program opens by clicking a button on them.

@@ -1,4 +1,3 @@
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' Jobs 7, 8, 9 and the tabs of 16: curve views, multi-plots, the data list and the Tabs menu, run
