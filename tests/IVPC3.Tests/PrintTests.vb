@@ -1,5 +1,3 @@
-' The tests drive forms and libgdiplus, which are not safe on parallel threads.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' Job 15: page setup, print preview and print, through MainForm's menu, its PrintDocument and the active

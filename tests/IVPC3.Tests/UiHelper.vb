@@ -1,3 +1,4 @@
+' The tests drive forms and libgdiplus, which are not safe on parallel threads.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
