@@ -1097,13 +1097,13 @@ Partial Public Class MainForm
 
 	End Sub
     ''' <summary>
-    ''' CleanUp runs before the base OnClosing. A failure while saving is reported but does not
-    ''' cancel the close.
+    ''' CleanUp runs before the base OnClosing, unless a worksheet's save prompt cancelled the
+    ''' close. A failure while saving is reported but does not cancel the close.
     ''' </summary>
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
         '--------------------------------------------------------------------------------
         Try
-            CleanUp()
+            If (e.Cancel = False) Then CleanUp()
         Catch ex As Exception
             ExceptionHandler.LogExceptionWithUserResponse(ex)
             MessageBox.Show(ex.Message, "Error Closing Main Application", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -305,7 +305,10 @@ Public Class NewCurveViewControl
         ' The final auto readings come from the sweep's own data, not the last live update.
         UpdateAutoReadings(CurveController.CurveData.Temperatures, CurveController.CurveIrradiances)
 
-        BindingContext(Curve).ResumeBinding()
+        ' Reads every bound value back, as ResumeBinding does on .NET but not under Mono.
+        For Each b As Binding In BindingContext(Curve).Bindings
+            b.ReadValue()
+        Next
         UpdateForm()
 
         butTakeCurve.Enabled = False
@@ -375,7 +378,8 @@ Public Class NewCurveViewControl
         Try
             DisableEditting(False) 'Enable Edditing 
             butTakeCurve.Enabled = False
-            m_chtPlot.Visible = False
+            ' The plot stays visible here: ZedGraph makes its window before it has a parent, and Mono
+            ' moves it into this control only if it is visible now. InitializeCurveTaking hides it.
             gbxVersion.Visible = True
             gbxVrange.Visible = True
             gbxIrange.Visible = True
