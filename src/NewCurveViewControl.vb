@@ -305,7 +305,8 @@ Public Class NewCurveViewControl
         ' The final auto readings come from the sweep's own data, not the last live update.
         UpdateAutoReadings(CurveController.CurveData.Temperatures, CurveController.CurveIrradiances)
 
-        ' Reads every bound value back, as ResumeBinding does on .NET but not under Mono.
+        BindingContext(Curve).ResumeBinding()
+        ' Mono's ResumeBinding reads nothing back, so every bound value is read again.
         For Each b As Binding In BindingContext(Curve).Bindings
             b.ReadValue()
         Next

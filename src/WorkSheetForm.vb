@@ -684,9 +684,6 @@ Public Class WorkSheetForm
 
         If selTab IsNot Nothing AndAlso selTab IsNot tbPage Then
             tabSheet.SelectedTab = selTab
-        ElseIf selTab Is tbPage Then
-            ' As .NET does on removing the selected page; Mono would keep showing none.
-            tabSheet.SelectedIndex = 0
         End If
         Dirty = True
     End Sub
