@@ -897,6 +897,8 @@ Partial Public Class MainForm
         m_Splash.Owner = Me
         m_Splash.lblVersion.Text = IVPC_VERSION
         m_Splash.Show()
+        ' Under Mono the window is mapped and painted only once its messages are handled.
+        Application.DoEvents()
         m_Splash.Refresh()
 
         InitializeComponent()
