@@ -5,7 +5,6 @@
 Public Class AutoCurveTests
     Implements IDisposable
 #Region " Helpers "
-    Private Const PANEL_VARIABLE As String = "IVPC_TRACER_PANEL"
     Private m_Main As MainForm
 
     ''' <summary>
@@ -17,7 +16,7 @@ Public Class AutoCurveTests
             file = WriteSample("isc=8.2" & vbLf & "voc=37.5" & vbLf & "temp1=40" & vbLf & "temp2=40" & vbLf &
                                "irrad1=1" & vbLf & "irrad2=1" & vbLf & panel.Replace("|", vbLf), ".txt")
         End If
-        Environment.SetEnvironmentVariable(PANEL_VARIABLE, file)
+        PlugIn(file)
     End Sub
 
     ''' <summary>
@@ -35,7 +34,7 @@ Public Class AutoCurveTests
         menu.ShowDropDown()
         menu.DropDownItems("ActivateAutoCurvesToolStripMenuItem").PerformClick()
         menu.HideDropDown()
-        If panel IsNot Nothing Then PumpUntil(Function() Text("txtTemp1Current") <> "", 5)
+        If panel IsNot Nothing Then WaitFor(Function() Text("txtTemp1Current") <> "", 5)
         Return m_Main.ActiveWorksheet
     End Function
 
@@ -61,15 +60,6 @@ Public Class AutoCurveTests
         Next
     End Sub
 
-    Private Shared Function PumpUntil(ByVal done As Func(Of Boolean), ByVal seconds As Double) As Boolean
-        Dim deadline As Date = Now.AddSeconds(seconds)
-        Do Until done() OrElse Now > deadline
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Return done()
-    End Function
-
     Private Function AutoLabel() As String
         Return CType(m_Main.Controls.Find("strpButtons", True)(0), ToolStrip).Items("tsbAutoLabel").Text
     End Function
@@ -81,11 +71,7 @@ Public Class AutoCurveTests
         If m_Main Is Nothing Then Return
         m_Main.ActiveWorksheet.DisableAutoCurves()
         m_Main.ActiveWorksheet.CloseAutoCurves()
-        For Each sheet As WorkSheetForm In m_Main.Worksheets
-            sheet.Dirty = False
-        Next
-        m_Main.Close()
-        PlugTracer(Nothing)
+        Quit(m_Main)
     End Sub
 #End Region
 
@@ -96,9 +82,9 @@ Public Class AutoCurveTests
         Assert.Equal("AUTO OFF", AutoLabel())
         ws.EnableAutoCurves()
         Assert.Equal("AUTO ON", AutoLabel())
-        Assert.True(PumpUntil(Function() ws.DataDocument.Curves.Count = 2, 10))
-        Assert.True(PumpUntil(Function() Text("txtStatus") = "Curve Count Reached", 3))
-        PumpUntil(Function() False, 1.5)
+        Assert.True(WaitFor(Function() ws.DataDocument.Curves.Count = 2, 10))
+        Assert.True(WaitFor(Function() Text("txtStatus") = "Curve Count Reached", 3))
+        WaitFor(Function() False, 1.5)
         Assert.Equal(2, ws.DataDocument.Curves.Count)
         Assert.Same(ws.DataDocument.Curves(1), ws.AutoForm.LastCurve)
         Assert.Equal(41.5, ws.AutoForm.LastCurve.Temp1.Value, 3)
@@ -124,9 +110,9 @@ Public Class AutoCurveTests
         SetControls(settings)
         ws.EnableAutoCurves()
         If status = "" Then
-            Assert.True(PumpUntil(Function() ws.DataDocument.Curves.Count = 1, 5))
+            Assert.True(WaitFor(Function() ws.DataDocument.Curves.Count = 1, 5))
         Else
-            PumpUntil(Function() False, 2.5)
+            WaitFor(Function() False, 2.5)
             Assert.Equal(status, Text("txtStatus"))
             Assert.Empty(ws.DataDocument.Curves)
         End If
@@ -139,12 +125,12 @@ Public Class AutoCurveTests
         ws.EnableAutoCurves()
         ' The window 00:00:00 to 00:00:00 has passed for today.
         Assert.Equal("Tomorrow", Text("txtNextCurve"))
-        PumpUntil(Function() False, 2.5)
+        WaitFor(Function() False, 2.5)
         Assert.Empty(ws.DataDocument.Curves)
         Dim stopPicker As DateTimePicker = Find(Of DateTimePicker)("dtpStop")
         stopPicker.Value = stopPicker.Value.Date.Add(New TimeSpan(23, 59, 59))
         Assert.NotEqual("Tomorrow", Text("txtNextCurve"))
-        Assert.True(PumpUntil(Function() ws.DataDocument.Curves.Count = 1, 5))
+        Assert.True(WaitFor(Function() ws.DataDocument.Curves.Count = 1, 5))
     End Sub
 
     <Fact>
@@ -157,11 +143,11 @@ Public Class AutoCurveTests
                                                          Next
                                                          Return Nothing
                                                      End Function
-        Assert.True(PumpUntil(Function() errors() IsNot Nothing AndAlso errors().ErrorCount >= 2, 6))
+        Assert.True(WaitFor(Function() errors() IsNot Nothing AndAlso errors().ErrorCount >= 2, 6))
         Assert.Empty(ws.DataDocument.Curves)
         Assert.True(Find(Of Button)("butTakeCurve").Enabled)
         PlugTracer("")
-        Assert.True(PumpUntil(Function() ws.DataDocument.Curves.Count = 1, 5))
+        Assert.True(WaitFor(Function() ws.DataDocument.Curves.Count = 1, 5))
         Assert.True(ws.AutoForm.AutoCurveEnabled)
     End Sub
 End Class

@@ -31,50 +31,6 @@ Public Class NormalizationTests
         Assert.True(Math.Abs(expected - actual) < 0.00001, what & ": expected " & expected & ", got " & actual)
     End Sub
 
-    ''' <summary>
-    ''' Runs action on the first visible form of the given type, once, whenever it shows.
-    ''' </summary>
-    Private Shared Function WhenShown(ByVal formType As Type, ByVal action As Action(Of Form)) As Timer
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If f.GetType Is formType AndAlso f.Visible Then
-                                       t.Stop()
-                                       action(f)
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
-    Private Shared Function Find(Of T As Control)(ByVal owner As Control, ByVal name As String) As T
-        Return CType(owner.Controls.Find(name, True)(0), T)
-    End Function
-
-    ''' <summary>
-    ''' A tool strip or menu item of the form, by name.
-    ''' </summary>
-    Private Shared Function Item(ByVal owner As Control, ByVal name As String) As ToolStripItem
-        For Each c As Control In owner.Controls
-            Dim found As ToolStripItem = If(TypeOf c Is ToolStrip, Item(CType(c, ToolStrip).Items, name), Item(c, name))
-            If found IsNot Nothing Then Return found
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Function Item(ByVal items As ToolStripItemCollection, ByVal name As String) As ToolStripItem
-        For Each i As ToolStripItem In items
-            If i.Name = name Then Return i
-            If TypeOf i Is ToolStripDropDownItem Then
-                Dim found As ToolStripItem = Item(CType(i, ToolStripDropDownItem).DropDownItems, name)
-                If found IsNot Nothing Then Return found
-            End If
-        Next
-        Return Nothing
-    End Function
-
     Private Shared Function Restart(ByVal frm As MainForm) As MainForm
         For Each sheet As WorkSheetForm In frm.Worksheets.ToArray
             sheet.SaveAs(WriteSample("", ".ivd"))
@@ -87,14 +43,6 @@ Public Class NormalizationTests
         Return again
     End Function
 
-    Private Shared Sub WaitFor(ByVal condition As Func(Of Boolean))
-        Dim until As Date = Now.AddSeconds(15)
-        While Not condition() AndAlso Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-    End Sub
-
     <Fact>
     Public Sub SetupFormAddsSelectedNormalizationThatTheNextStartLoads()
         NewAppDataFolder()
@@ -105,7 +53,7 @@ Public Class NormalizationTests
                                                        Find(Of RadioButton)(f, "radIrrad2").Checked = True
                                                        Find(Of Button)(f, "butDone").PerformClick()
                                                    End Sub)
-            Item(frm, "NormalizationToolStripMenuItem").PerformClick()
+            FindItem(frm, "NormalizationToolStripMenuItem").PerformClick()
         End Using
         Dim norm As Normalization = frm.Normalizations.Selected
         Assert.IsType(Of NormASTM96)(norm)
@@ -118,7 +66,7 @@ Public Class NormalizationTests
         Assert.Same(loaded, Assert.Single(again.Normalizations.Normalizations))
         Assert.Equal(Normalization.IrradianceSource.IRRAD2, loaded.IrradSource)
         Assert.Same(loaded, again.Normalizations.LastUsedByType(2))
-        Assert.Equal(loaded.Name, Item(again, "tsbNormName").Text)
+        Assert.Equal(loaded.Name, FindItem(again, "tsbNormName").Text)
         again.Close()
     End Sub
 
@@ -142,7 +90,7 @@ Public Class NormalizationTests
         For Each row As DataGridViewRow In grid.Rows
             row.Selected = row.DataBoundItem Is source
         Next
-        Item(frm, "NormalizeToolStripButton").PerformClick()
+        FindItem(frm, "NormalizeToolStripButton").PerformClick()
 
         Assert.Equal(3, doc.Curves.Count)
         Dim normCurve As IVCurve = doc.Curves(2)
@@ -221,7 +169,7 @@ Public Class NormalizationTests
     <Fact>
     Public Sub QuickCurveIsAutoFilledThenAutoNormalized()
         NewAppDataFolder()
-        Environment.SetEnvironmentVariable("IVPC_TRACER_PANEL", WriteSample(PANEL, ".txt"))
+        PlugIn(WriteSample(PANEL, ".txt"))
         Try
             Dim frm As MainForm = StartWithNewWorksheet()
             Dim sheet As WorkSheetForm = frm.ActiveWorksheet
@@ -236,15 +184,15 @@ Public Class NormalizationTests
                                                              Find(Of RadioButton)(f, "radIlow").Checked = True
                                                              Find(Of Button)(f, "butClose").PerformClick()
                                                          End Sub)
-                Item(frm, "AutoFillToolStripMenuItem").PerformClick()
+                FindItem(frm, "AutoFillToolStripMenuItem").PerformClick()
             End Using
             Assert.Equal("Roof", sheet.Properties.AutoConfiguration.AutoFillName)
-            Item(frm, "AutoFillEnabledToolStripMenuItem").PerformClick()
-            Item(frm, "AutoNormalizeToolStripMenuItem").PerformClick()
+            FindItem(frm, "AutoFillEnabledToolStripMenuItem").PerformClick()
+            FindItem(frm, "AutoNormalizeToolStripMenuItem").PerformClick()
             frm.Normalizations.Selected = New NormAprox With {.Name = "Std"}
             frm.TakeNewCurve(True)
             Dim doc As IvDataDocument = sheet.DataDocument
-            WaitFor(Function() doc.Curves.Count = 2)
+            WaitFor(Function() doc.Curves.Count = 2, 15)
 
             Dim measured As IVCurve = doc.Curves(0)
             Assert.Equal("Mod 1", measured.Name)
@@ -256,14 +204,14 @@ Public Class NormalizationTests
             Assert.Equal("Mod 1", normCurve.Name)
             Restart(frm).Close()
         Finally
-            Environment.SetEnvironmentVariable("IVPC_TRACER_PANEL", Nothing)
+            PlugIn(Nothing)
         End Try
     End Sub
 
     <Fact>
     Public Sub PyranometerSetupShowsLiveReadingsAndTheNextStartKeepsTheAssignment()
         NewAppDataFolder()
-        Environment.SetEnvironmentVariable("IVPC_TRACER_PANEL", WriteSample(PANEL, ".txt"))
+        PlugIn(WriteSample(PANEL, ".txt"))
         Try
             Dim frm As MainForm = StartWithNewWorksheet()
             Dim reading As String = ""
@@ -276,11 +224,11 @@ Public Class NormalizationTests
                                                                combo.DroppedDown = True
                                                                combo.SelectedIndex = 1
                                                                combo.DroppedDown = False
-                                                               WaitFor(Function() Find(Of TextBox)(f, "txtIrrad1").Text <> "")
+                                                               WaitFor(Function() Find(Of TextBox)(f, "txtIrrad1").Text <> "", 15)
                                                                reading = Find(Of TextBox)(f, "txtIrrad1").Text & " " & Find(Of TextBox)(f, "txtIrrad2").Text
                                                                Find(Of Button)(f, "butClose").PerformClick()
                                                            End Sub)
-                Item(frm, "PyranometersToolStripMenuItem").PerformClick()
+                FindItem(frm, "PyranometersToolStripMenuItem").PerformClick()
             End Using
             ' 1000 * 0.0095 / (0.01 + 0.0095 * 0.001 * (41.5 - 25)); input 2 has no pyranometer.
             Assert.Equal("935 -999", reading)
@@ -292,10 +240,10 @@ Public Class NormalizationTests
             Assert.Same(loaded, again.Pyranometers.PyranometerInputs(0).Pyranometer)
             Assert.Equal(0.001, loaded.Alpha)
             Assert.Equal(PyranometerInput.TEMP_SOURCE.TEMP1, loaded.TemperatureSource)
-            Assert.Equal(loaded.Name, Item(again, "tsbPyra1Name").Text)
+            Assert.Equal(loaded.Name, FindItem(again, "tsbPyra1Name").Text)
             again.Close()
         Finally
-            Environment.SetEnvironmentVariable("IVPC_TRACER_PANEL", Nothing)
+            PlugIn(Nothing)
         End Try
     End Sub
 

@@ -21,42 +21,9 @@ Public Class PrintTests
         Return WriteSample(text.ToString, ".ivm")
     End Function
 
-    Private Shared Function StartWithCurves(ByVal numCurves As Integer, ByVal numPoints As Integer) As MainForm
-        NewAppDataFolder()
-        Dim frm As MainForm = StartWithNewWorksheet()
-        frm.ActiveWorksheet.DataDocument.ImportIvaData(CurvesFile(numCurves, numPoints))
-        Application.DoEvents()
-        Return frm
-    End Function
-
-    Private Shared Sub CloseUnsaved(ByVal frm As MainForm)
-        For Each sheet As WorkSheetForm In frm.Worksheets
-            sheet.Dirty = False
-        Next
-        frm.Close()
-    End Sub
-
     ''' <summary>
-    ''' Runs answer once on the first visible form of the given type, whenever it shows.
+    ''' Clicks the item without opening its menu first (PrintWritesPdf failed with the shared ClickMenu).
     ''' </summary>
-    Private Shared Function OnDialog(ByVal formType As Type, ByVal answer As Action(Of Form)) As Timer
-        Dim t As New Timer With {.Interval = 200, .Enabled = True}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If f.GetType Is formType AndAlso f.Visible Then
-                                       t.Stop()
-                                       answer(f)
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        Return t
-    End Function
-
-    Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
-        Return CType(parent.Controls.Find(name, True)(0), T)
-    End Function
-
     Private Shared Sub ClickMenu(ByVal frm As MainForm, ByVal name As String)
         For Each top As ToolStripMenuItem In frm.MainMenuStrip.Items
             For Each item As ToolStripItem In top.DropDownItems
@@ -72,7 +39,7 @@ Public Class PrintTests
     ''' </summary>
     Private Shared Function PreviewPages(ByVal frm As MainForm, ByVal menuItem As String, Optional ByVal printAs As String = "radTiled") As Integer
         Dim pages As Integer = -1
-        Dim what As Timer = OnDialog(GetType(PrintWhatDialog), Sub(f)
+        Dim what As Timer = WhenShown(GetType(PrintWhatDialog), Sub(f)
                                                                    Find(Of RadioButton)(f, printAs).Checked = True
                                                                    Find(Of Button)(f, "OK_Button").PerformClick()
                                                                End Sub)
@@ -99,8 +66,8 @@ Public Class PrintTests
 
     <Fact>
     Public Sub PageSetupLayoutShowsInItsPreview()
-        Dim frm As MainForm = StartWithCurves(5, 3)
-        Dim setup As Timer = OnDialog(GetType(PageSetupDialog), Sub(f)
+        Dim frm As MainForm = StartWithCurves(CurvesFile(5, 3))
+        Dim setup As Timer = WhenShown(GetType(PageSetupDialog), Sub(f)
                                                                     Find(Of NumericUpDown)(f, "nudNumCurvesAcrossCurveList").Value = 1
                                                                     Find(Of NumericUpDown)(f, "nudNumCurvesDownCurveList").Value = 1
                                                                     Find(Of Button)(f, "butPrintPreview").PerformClick()
@@ -110,7 +77,7 @@ Public Class PrintTests
         Assert.Equal(1, frm.ActiveWorksheet.Properties.PageSettings.NumCurvesDown)
         Assert.Equal(IVPC_PageSettings.WhatToPrint.TiledCurves, frm.ActiveWorksheet.Properties.PageSettings.PrintAs)
         Assert.True(frm.ActiveWorksheet.Dirty)
-        CloseUnsaved(frm)
+        Quit(frm)
     End Sub
 
     ''' <summary>
@@ -122,21 +89,21 @@ Public Class PrintTests
     <InlineData("radSingle", 5, 120, 5, 5)>
     <InlineData("radGrid", 250, 3, 2, 250)>
     Public Sub DataListPreviewFollowsPrintChoice(ByVal printAs As String, ByVal numCurves As Integer, ByVal numPoints As Integer, ByVal minPages As Integer, ByVal maxPages As Integer)
-        Dim frm As MainForm = StartWithCurves(numCurves, numPoints)
+        Dim frm As MainForm = StartWithCurves(CurvesFile(numCurves, numPoints))
         Assert.InRange(PreviewPages(frm, "PrintPreviewToolStripMenuItem", printAs), minPages, maxPages)
-        CloseUnsaved(frm)
+        Quit(frm)
     End Sub
 
     <Theory>
     <InlineData(False)>
     <InlineData(True)>
     Public Sub CurvePointsRunOverPages(ByVal printPoints As Boolean)
-        Dim frm As MainForm = StartWithCurves(1, 120)
+        Dim frm As MainForm = StartWithCurves(CurvesFile(1, 120))
         Dim sheet As WorkSheetForm = frm.ActiveWorksheet
         sheet.Properties.PageSettings.PrintPoints = printPoints
         sheet.ViewCurve(sheet.DataDocument.Curves(0), True)
         Assert.Equal(printPoints, PreviewPages(frm, "PrintPreviewToolStripMenuItem") > 1)
-        CloseUnsaved(frm)
+        Quit(frm)
     End Sub
 
     ''' <summary>
@@ -147,7 +114,7 @@ Public Class PrintTests
     <InlineData(MultiCurveViewProperties.ViewModeType.MULTIPLOT, True, 120, 2, 120)>
     <InlineData(MultiCurveViewProperties.ViewModeType.TILED, True, 5, 2, 2)>
     Public Sub MultiCurvePreviewFollowsViewMode(ByVal mode As MultiCurveViewProperties.ViewModeType, ByVal printGrid As Boolean, ByVal numCurves As Integer, ByVal minPages As Integer, ByVal maxPages As Integer)
-        Dim frm As MainForm = StartWithCurves(numCurves, 3)
+        Dim frm As MainForm = StartWithCurves(CurvesFile(numCurves, 3))
         Dim sheet As WorkSheetForm = frm.ActiveWorksheet
         sheet.Properties.PageSettings.PrintGrid = printGrid
         sheet.Properties.MultiCurveViewProperties.ViewMode = mode
@@ -155,7 +122,7 @@ Public Class PrintTests
         sheet.MultiCurveChecked()
         Application.DoEvents()
         Assert.InRange(PreviewPages(frm, "PrintPreviewToolStripMenuItem"), minPages, maxPages)
-        CloseUnsaved(frm)
+        Quit(frm)
     End Sub
 
     ''' <summary>
@@ -206,14 +173,14 @@ Public Class PrintTests
     Public Sub PrintWritesPdf()
         Dim pdfDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim started As DateTime = DateTime.Now.AddSeconds(-1)
-        Dim frm As MainForm = StartWithCurves(1, 3)
-        Dim what As Timer = OnDialog(GetType(PrintWhatDialog), Sub(f) Find(Of Button)(f, "OK_Button").PerformClick())
-        Dim print As Timer = OnDialog(GetType(PrintDialog).Assembly.GetType("System.Windows.Forms.CommonDialog+DialogForm"),
+        Dim frm As MainForm = StartWithCurves(CurvesFile(1, 3))
+        Dim what As Timer = WhenShown(GetType(PrintWhatDialog), Sub(f) Find(Of Button)(f, "OK_Button").PerformClick())
+        Dim print As Timer = WhenShown(GetType(PrintDialog).Assembly.GetType("System.Windows.Forms.CommonDialog+DialogForm"),
                                       Sub(f) CType(f.AcceptButton, Button).PerformClick())
         ClickMenu(frm, "PrintToolStripMenuItem")
         what.Dispose()
         print.Dispose()
-        CloseUnsaved(frm)
+        Quit(frm)
         Dim pdfs As New List(Of String)
         For i As Integer = 1 To 60
             If Directory.Exists(pdfDir) Then pdfs = Directory.GetFiles(pdfDir, "*.pdf").Where(Function(f) File.GetLastWriteTime(f) >= started).ToList

@@ -5,19 +5,6 @@
 ''' </summary>
 Public Class TracerTests
 #Region " Helpers "
-    Private Const PANEL_VARIABLE As String = "IVPC_TRACER_PANEL"
-
-    ''' <summary>
-    ''' Points the stand-in tracer at the panel file in stubs/ of the repository, or unplugs it.
-    ''' </summary>
-    Private Shared Sub PlugIn(ByVal panelFile As String)
-        Dim dir As DirectoryInfo = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        Do Until panelFile Is Nothing OrElse File.Exists(Path.Combine(dir.FullName, "stubs", panelFile))
-            dir = dir.Parent
-        Loop
-        Environment.SetEnvironmentVariable(PANEL_VARIABLE, If(panelFile Is Nothing, Nothing, Path.Combine(dir.FullName, "stubs", panelFile)))
-    End Sub
-
     ''' <summary>
     ''' Starts the program with the tracer given (Nothing: none) and, with one, waits for the version
     ''' that OnLoad asks it for.
@@ -30,106 +17,9 @@ Public Class TracerTests
         Return frm
     End Function
 
-    Private Shared Sub Quit(ByVal frm As MainForm)
-        For Each sheet As WorkSheetForm In frm.Worksheets
-            sheet.Dirty = False
-        Next
-        frm.Close()
-        PlugIn(Nothing)
-    End Sub
-
-    ''' <summary>
-    ''' Pumps messages, since results come back by BeginInvoke, until the condition holds or 10 s pass.
-    ''' </summary>
-    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
-        Dim giveUp As Date = Now.AddSeconds(10)
-        Do Until condition()
-            If Now > giveUp Then Return False
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Return True
-    End Function
-
-    ''' <summary>
-    ''' Runs show, which opens a modal dialog, while a timer takes each step in turn once it returns
-    ''' True. After 20 s the top dialog is closed so the test fails rather than hangs. True when every
-    ''' step ran.
-    ''' </summary>
-    Private Shared Function WithSteps(ByVal show As Action, ByVal ParamArray steps() As Func(Of Boolean)) As Boolean
-        Dim pending As New Queue(Of Func(Of Boolean))(steps)
-        Dim giveUp As Date = Now.AddSeconds(20)
-        Dim t As New Timer With {.Interval = 200, .Enabled = True}
-        AddHandler t.Tick, Sub()
-                               If pending.Count = 0 Then Return
-                               If Now < giveUp Then
-                                   If pending.Peek()() Then pending.Dequeue()
-                               Else
-                                   Dim top As Form = Nothing
-                                   For Each f As Form In Application.OpenForms
-                                       If f.Visible AndAlso f.Modal Then top = f
-                                   Next
-                                   If top IsNot Nothing Then top.Close()
-                               End If
-                           End Sub
-        show()
-        t.Dispose()
-        Return pending.Count = 0
-    End Function
-
-    ''' <summary>
-    ''' The visible form of the type, or a message box when the type is Nothing.
-    ''' </summary>
-    Private Shared Function OpenForm(ByVal formType As Type) As Form
-        For Each f As Form In Application.OpenForms
-            If f.Visible AndAlso If(formType Is Nothing, f.GetType.Name = "MessageBoxForm", f.GetType Is formType) Then Return f
-        Next
-        Return Nothing
-    End Function
 
     Private Shared Function BoxText(ByVal box As Form) As String
         Return CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
-    End Function
-
-    ''' <summary>
-    ''' Clicks the named button once its form shows, after the timer's tick returns (Mono holds the
-    ''' timer while a tick runs, and the click may open another dialog).
-    ''' </summary>
-    Private Shared Function Click(ByVal f As Form, ByVal name As String) As Boolean
-        If f Is Nothing Then Return False
-        Dim b As Button = Find(Of Button)(f, name)
-        b.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
-        Return True
-    End Function
-
-    Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
-        Return CType(parent.Controls.Find(name, True)(0), T)
-    End Function
-
-    Private Shared Function FindItem(ByVal items As ToolStripItemCollection, ByVal name As String) As ToolStripMenuItem
-        For Each item As ToolStripItem In items
-            If item.Name = name Then Return CType(item, ToolStripMenuItem)
-            If TypeOf item Is ToolStripMenuItem Then
-                Dim found As ToolStripMenuItem = FindItem(CType(item, ToolStripMenuItem).DropDownItems, name)
-                If found IsNot Nothing Then Return found
-            End If
-        Next
-        Return Nothing
-    End Function
-
-    ''' <summary>
-    ''' Opens the item's menu, so its DropDownOpening sets what is enabled, and clicks the item;
-    ''' returns whether it was enabled.
-    ''' </summary>
-    Private Shared Function ClickMenu(ByVal frm As MainForm, ByVal name As String) As Boolean
-        Dim item As ToolStripMenuItem = FindItem(frm.MainMenuStrip.Items, name)
-        Dim menu As ToolStripMenuItem = CType(item.OwnerItem, ToolStripMenuItem)
-        menu.ShowDropDown()
-        Dim enabled As Boolean = item.Enabled
-        item.PerformClick()
-        menu.HideDropDown()
-        Application.DoEvents()
-        Return enabled
     End Function
 
     Private Shared Function NewCurveControl(ByVal ws As WorkSheetForm) As NewCurveViewControl

@@ -5,51 +5,6 @@
 ''' </summary>
 Public Class ViewTests
 #Region " Helpers "
-    ''' <summary>
-    ''' Starts the program with a new worksheet holding Panel One, A and B (in that order).
-    ''' </summary>
-    Private Shared Function StartWithCurves() As MainForm
-        NewAppDataFolder()
-        Dim frm As MainForm = StartWithNewWorksheet()
-        frm.ActiveWorksheet.DataDocument.ImportIvaData(WriteSample(ONE_IVA, ".iva"))
-        frm.ActiveWorksheet.DataDocument.ImportIvaData(WriteSample(TWO_IVM, ".ivm"))
-        Application.DoEvents()
-        Return frm
-    End Function
-
-    Private Shared Sub Quit(ByVal frm As MainForm)
-        For Each sheet As WorkSheetForm In frm.Worksheets
-            sheet.Dirty = False
-        Next
-        frm.Close()
-    End Sub
-
-    Private Shared Function FindItem(ByVal items As ToolStripItemCollection, ByVal name As String) As ToolStripMenuItem
-        For Each item As ToolStripItem In items
-            If item.Name = name Then Return CType(item, ToolStripMenuItem)
-            If TypeOf item Is ToolStripMenuItem Then
-                Dim found As ToolStripMenuItem = FindItem(CType(item, ToolStripMenuItem).DropDownItems, name)
-                If found IsNot Nothing Then Return found
-            End If
-        Next
-        Return Nothing
-    End Function
-
-    ''' <summary>
-    ''' Opens the item's menu, so its DropDownOpening sets what is enabled, and clicks the item;
-    ''' returns whether it was enabled.
-    ''' </summary>
-    Private Shared Function ClickMenu(ByVal frm As MainForm, ByVal name As String) As Boolean
-        Dim item As ToolStripMenuItem = FindItem(frm.MainMenuStrip.Items, name)
-        Dim menu As ToolStripMenuItem = CType(item.OwnerItem, ToolStripMenuItem)
-        menu.ShowDropDown()
-        Dim enabled As Boolean = item.Enabled
-        item.PerformClick()
-        menu.HideDropDown()
-        Application.DoEvents()
-        Return enabled
-    End Function
-
     Private Shared Function TabsOf(ByVal ws As WorkSheetForm) As TabControl
         Return CType(ws.Controls.Find("tabSheet", True)(0), TabControl)
     End Function
@@ -87,20 +42,6 @@ Public Class ViewTests
         Return String.Join(",", names)
     End Function
 
-    Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
-        Return CType(parent.Controls.Find(name, True)(0), T)
-    End Function
-
-    ''' <summary>
-    ''' The visible form of the type, or a message box when the type is Nothing.
-    ''' </summary>
-    Private Shared Function OpenForm(ByVal formType As Type) As Form
-        For Each f As Form In Application.OpenForms
-            If f.Visible AndAlso If(formType Is Nothing, f.GetType.Name = "MessageBoxForm", f.GetType Is formType) Then Return f
-        Next
-        Return Nothing
-    End Function
-
     Private Shared Function FindOfType(Of T As Control)(ByVal parent As Control) As T
         For Each c As Control In parent.Controls
             If TypeOf c Is T Then Return CType(c, T)
@@ -124,14 +65,6 @@ Public Class ViewTests
         Click(ButtonOf(editor, button))
         Return True
     End Function
-
-    ''' <summary>
-    ''' Clicks after the timer's tick returns, since Mono holds the timer while a tick runs and the
-    ''' click may open another dialog.
-    ''' </summary>
-    Private Shared Sub Click(ByVal button As Button)
-        button.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
-    End Sub
 
     Private Shared Function EnterName(ByVal entry As Form, ByVal name As String) As Boolean
         If entry Is Nothing Then Return False
@@ -378,22 +311,7 @@ Public Class ViewTests
                           End Function)
             steps.Enqueue(Function() EditorStep(editor(), "Attic", "&Delete"))
             steps.Enqueue(Function() EditorStep(editor(), Nothing, "Close"))
-            ' A step that never comes true closes the dialogs after 20 s, so the test fails rather than hangs.
-            Dim giveUp As Date = Now.AddSeconds(20)
-            Dim t As New Timer With {.Interval = 200, .Enabled = True}
-            AddHandler t.Tick, Sub()
-                                   If steps.Count = 0 Then Return
-                                   If Now < giveUp Then
-                                       If steps.Peek()() Then steps.Dequeue()
-                                   Else
-                                       Dim top As Form = If(OpenForm(Nothing), If(entry(), editor()))
-                                       If top IsNot Nothing Then top.Close()
-                                   End If
-                               End Sub
-            selector.SelectedIndex = selector.Items.Count - 1
-            t.Dispose()
-
-            Assert.Empty(steps)
+            Assert.True(WithSteps(Sub() selector.SelectedIndex = selector.Items.Count - 1, steps.ToArray))
             Assert.Equal("Attic", renamed)
             Assert.False(unfiledEditable)
             Assert.Equal({"Edit Categories"}, refused.ToArray)
