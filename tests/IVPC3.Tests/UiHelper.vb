@@ -164,6 +164,8 @@ Public Module UiHelper
             panelFile = Path.Combine(dir.FullName, "stubs", panelFile)
         End If
         Environment.SetEnvironmentVariable("IVPC_TRACER_PANEL", panelFile)
+        ' The stand-in is one device for the whole process: the tracer of an earlier start is unplugged.
+        FTD2XX.Close_USB_Device()
     End Sub
 
     ''' <summary>
