@@ -183,7 +183,7 @@ Public Class PrintTests
         Quit(frm)
         Dim pdfs As New List(Of String)
         For i As Integer = 1 To 60
-            If Directory.Exists(pdfDir) Then pdfs = Directory.GetFiles(pdfDir, "*.pdf").Where(Function(f) File.GetLastWriteTime(f) >= started).ToList
+            If Directory.Exists(pdfDir) Then pdfs = Directory.GetFiles(pdfDir, "*.pdf").Where(Function(f) File.GetLastWriteTime(f) >= started AndAlso New FileInfo(f).Length > 0).ToList
             If pdfs.Count > 0 Then Exit For
             Threading.Thread.Sleep(500)
         Next
