@@ -202,6 +202,9 @@ Public Class TracerTests
         PlugIn("panel-example.txt")
         Dim tracer As New CurveTracer
         Try
+            ' As at the program's start, the version command comes first: the stand-in device may
+            ' already be open from a start before, and only the version line enables analog reads.
+            tracer.SendVersionCommand()
             Dim ex As CurveTracer.TracerHardwareException = Assert.Throws(Of CurveTracer.TracerHardwareException)(Function() tracer.ReadAnalog(5, 1))
             Assert.Equal(CurveTracer.TracerHardwareException.TracerReturnCodes.INVALID_CHANNEL, ex.HardwareError)
             Assert.Equal(12.6, tracer.ReadBatteryVoltage(), 0.001)
