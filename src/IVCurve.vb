@@ -845,6 +845,7 @@ Imports System.Xml
         CategoryNumber = DataDocument.GetCatNum(catname)
         If CategoryNumber = 1 Then
             DataDocument.AddCategory(catname)
+            CategoryNumber = DataDocument.GetCatNum(catname)
         End If
 
 

@@ -399,7 +399,9 @@ Public Class MainForm
 			AddHandler worksheet.TabChanged, AddressOf WorksheetTabChangedEventHandler
 			AddHandler worksheet.Closing, AddressOf WorkSheetClosing
 			AddHandler worksheet.AutoCurveStatusChanged, AddressOf WorksheetAutoCurve_StatusChanged
-			AddRecentFile(worksheet.Filename)
+			' Mono raises no MdiChildActivate when the last worksheet closes.
+			AddHandler worksheet.FormClosed, Sub() OnMdiChildActivate(EventArgs.Empty)
+			If (worksheet.Filename IsNot Nothing) Then AddRecentFile(worksheet.Filename)
 		End If
 	End Sub
     Private Sub ShowWorksheet(ByVal worksheet As WorkSheetForm)
@@ -1166,9 +1168,8 @@ Partial Public Class MainForm
     End Sub
     Private Sub SaveWorksheetToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveWorksheetToolStripMenuItem.Click
         '--------------------------------------------------------------------------------
-        SaveWorkSheet(ActiveWorksheet)
         Try
-
+            SaveWorkSheet(ActiveWorksheet)
         Catch ex As Exception
             ExceptionHandler.LogExceptionWithUserResponse(ex)
             MessageBox.Show(ex.Message, "Worksheet Save Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -126,6 +126,9 @@ Partial Public Class MultiCurveViewControl
         End Get
         Set(value As MultiCurveViewProperties.ViewModeType)
             SetDisplayMode(value)
+            NotifyPropertyChanged("ViewMode")
+            ' Mono's binding follows only a ViewModeChanged event, so the buttons are set here too.
+            vmcViewMode.ViewModeSelection = value
             Dirty = True
         End Set
     End Property

@@ -619,9 +619,8 @@ Public Class WorkSheetForm
         Cursor.Current = Cursors.WaitCursor
         Try
             If Not Normalization Is Nothing Then
-                ' The output curve is added to the document before Normalize runs. On failure only
-                ' the returned reference is cleared, and nothing here takes the curve back out of
-                ' the document.
+                ' The output curve is added to the document before Normalize runs and taken back
+                ' out on failure.
                 Dim outCurve As IVCurve = DataDocument.CreateNewCurveInitializedLike(sourceCurve)
                 DataDocument.AddCurve(outCurve)
 
@@ -638,6 +637,7 @@ Public Class WorkSheetForm
                     Else
                         ExceptionHandler.LogExceptionWithUserResponse(anExcept)
                     End If
+                    DataDocument.DeleteCurve(outCurve)
                     outCurve = Nothing
 
                 End Try

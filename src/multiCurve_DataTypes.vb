@@ -111,7 +111,7 @@ Public Class MultiCurveViewProperties
 
 
     ' Grid view properties
-    Private m_GridVisibleColumnList As List(Of String)
+    Private m_GridVisibleColumnList As New List(Of String)
     Private m_ViewMode As ViewModeType = ViewModeType.MULTIPLOT
     Private m_GridSort As String = ""
 
@@ -168,7 +168,7 @@ Public Class MultiCurveViewProperties
         End Get
         Set(ByVal value As List(Of String))
             ' This is a reference check: editing the current list in place raises no notification,
-            ' so assign a new list to report a change. Until assigned the list is Nothing.
+            ' so assign a new list to report a change.
             If (Not (m_GridVisibleColumnList Is value)) Then
                 m_GridVisibleColumnList = value
                 NotifyPropertyChanged("GridVisibleColumnList")

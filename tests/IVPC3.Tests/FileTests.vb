@@ -86,7 +86,7 @@ Public Class FileTests
         Dim source As IvDataDocument = ImportCurve()
         Dim file As String = WriteSample("", ".xml")
         source.Export(source.Curves, file, IvDataDocument.ExportFileTypes.XML)
-        IO.File.WriteAllText(file, IO.File.ReadAllText(file).Replace("<Voc>40.2</Voc>", "<Voc>abc</Voc>"))
+        IO.File.WriteAllText(file, IO.File.ReadAllText(file).Replace("<Volts>30</Volts>", "<Volts>abc</Volts>"))
         Dim doc As New IvDataDocument
         Using boxes As New MessageBoxCloser
             Assert.Empty(doc.ImportXmlData(file))
@@ -95,11 +95,32 @@ Public Class FileTests
         Assert.Empty(doc.Curves)
     End Sub
 
+    <Fact>
+    Public Sub XmlWithElementsInAnyOrderOrMissingImportsIntoItsCategory()
+        NewAppDataFolder()
+        CopySchemaBesideRunner()
+        Dim file As String = WriteSample("<?xml version=""1.0"" encoding=""utf-8""?>" &
+            "<IV_Curves xmlns=""http://www.lorrodor.com/ivpc3/xmlns/iv_curves""><Version>1.00</Version><NumberOfCurves>1</NumberOfCurves>" &
+            "<Curve><Name>Panel 2</Name><Category>Array B</Category><Voc>38</Voc><Isc>5.2</Isc>" &
+            "<Temperature1><Value>30</Value><InputSource>MANUAL</InputSource></Temperature1><Date_Time>2020-03-15T11:00:00</Date_Time>" &
+            "<Points><Point><Amps>5.2</Amps><Volts>0</Volts></Point><Point><Volts>38</Volts><Amps>0</Amps></Point></Points></Curve></IV_Curves>", ".xml")
+        Dim doc As New IvDataDocument
+        Dim crv As IVCurve
+        Using boxes As New MessageBoxCloser
+            crv = Assert.Single(doc.ImportXmlData(file))
+        End Using
+        Assert.Equal(38, crv.Voc)
+        Assert.Equal(5.2, crv.Isc)
+        Assert.Equal(30, crv.Temp1.Value)
+        Assert.Equal(2, crv.NumPoints)
+        Assert.Equal("Array B", crv.Category.Name)
+    End Sub
+
     ''' <summary>
     ''' XML import looks for IV_Curves.xsd beside the running program, here the test runner.
     ''' </summary>
     Private Shared Sub CopySchemaBesideRunner()
         Dim dest As String = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "IV_Curves.xsd")
-        If Not IO.File.Exists(dest) Then IO.File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IV_Curves.xsd"), dest)
+        IO.File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "IV_Curves.xsd"), dest, True)
     End Sub
 End Class

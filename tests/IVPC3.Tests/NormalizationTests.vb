@@ -115,6 +115,7 @@ Public Class NormalizationTests
             Assert.Null(frm.ActiveWorksheet.Normalize(empty))
             Assert.Equal("Normalization Error", Assert.Single(boxes.Captions))
         End Using
+        Assert.Same(empty, Assert.Single(frm.ActiveWorksheet.DataDocument.Curves))
         Restart(frm).Close()
     End Sub
 

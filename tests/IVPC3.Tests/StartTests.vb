@@ -17,6 +17,26 @@ Public Class StartTests
         again.RunMode = NagScreen.RunModeType.FULL
         again.Show()
         Assert.Equal(saved, again.Worksheets(0).Filename)
+        ' The untitled sheet of the first start left no blank entry in the recent list.
+        Assert.Equal({saved}, again.Configuration.RecentWorksheetFiles)
         again.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheLastWorksheetDisablesItsButtonsAndSaveReachedAnywayShowsTheSaveError()
+        NewAppDataFolder()
+        Dim frm As MainForm = StartWithNewWorksheet()
+        frm.ActiveWorksheet.Dirty = False
+        ClickMenu(frm, "CloseWorksheetToolStripMenuItem")
+        Assert.Empty(frm.Worksheets)
+        For Each name As String In {"SaveToolStripButton", "PrintToolStripButton", "NewCurveToolStripButton", "QuickCurveToolStripButton", "NormalizeToolStripButton", "tsbAutoLabel"}
+            Assert.False(FindItem(frm, name).Enabled, name)
+        Next
+        Using boxes As New MessageBoxCloser
+            FindItem(frm, "SaveToolStripButton").PerformClick()
+            Assert.True(WaitFor(Function() boxes.Captions.Contains("Worksheet Save Error")))
+        End Using
+        Assert.True(frm.Visible)
+        Quit(frm)
     End Sub
 End Class

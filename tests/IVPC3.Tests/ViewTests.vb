@@ -66,6 +66,18 @@ Public Class ViewTests
         Return True
     End Function
 
+    ''' <summary>
+    ''' A multi-plot of the named curves, switched to tiles by its Tile button.
+    ''' </summary>
+    Private Shared Function TiledMultiPlot(ByVal frm As MainForm, ByVal ParamArray names() As String) As MultiCurveTab
+        SelectRows(frm.ActiveWorksheet, names)
+        ClickMenu(frm, "MultiPlotSelectedToolStripMenuItem")
+        Dim multi As MultiCurveTab = CType(TabsOf(frm.ActiveWorksheet).SelectedTab, MultiCurveTab)
+        Find(Of RadioButton)(multi, "radTile").Checked = True
+        Application.DoEvents()
+        Return multi
+    End Function
+
     Private Shared Function EnterName(ByVal entry As Form, ByVal name As String) As Boolean
         If entry Is Nothing Then Return False
         Find(Of TextBox)(entry, "txtEntry").Text = name
@@ -159,11 +171,7 @@ Public Class ViewTests
         Dim frm As MainForm = StartWithCurves()
         Try
             Dim ws As WorkSheetForm = frm.ActiveWorksheet
-            SelectRows(ws, "Panel One", "B")
-            ClickMenu(frm, "MultiPlotSelectedToolStripMenuItem")
-            Dim multi As MultiCurveTab = CType(TabsOf(ws).SelectedTab, MultiCurveTab)
-            Find(Of RadioButton)(multi, "radTile").Checked = True
-            Application.DoEvents()
+            Dim multi As MultiCurveTab = TiledMultiPlot(frm, "Panel One", "B")
             Assert.Equal(MultiCurveViewProperties.ViewModeType.TILED, multi.MultiCurveControl.ViewMode)
             Assert.True(multi.MultiCurveControl.TilePlot.Visible)
             Assert.Equal(2, multi.MultiCurveControl.TilePlot.Plots.Count)
@@ -342,6 +350,21 @@ Public Class ViewTests
             Assert.False(grid.Columns(IvpcDataGrid.COL_NAME_SITE).Visible)
             Assert.Equal("Panel One,B,A", RowNames(ws))
             Assert.Equal("Name DESC", ws.DataList.GetCopyOfViewProperties().GridSort)
+        Finally
+            Quit(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ApplyDefaultOnAMultiPlotOfANewWorksheetSetsItsModeAndButtons()
+        Dim frm As MainForm = StartWithCurves()
+        Try
+            Dim multi As MultiCurveTab = TiledMultiPlot(frm, "A", "B")
+            Assert.True(ClickMenu(frm, "ApplyDefaultToolStripMenuItem"))
+
+            Assert.Equal(MultiCurveViewProperties.ViewModeType.MULTIPLOT, multi.MultiCurveControl.ViewMode)
+            Assert.False(multi.MultiCurveControl.TilePlot.Visible)
+            Assert.True(Find(Of RadioButton)(multi, "radMultiPlot").Checked)
         Finally
             Quit(frm)
         End Try
