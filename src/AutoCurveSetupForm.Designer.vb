@@ -699,7 +699,7 @@ Partial Class AutoCurveSetupForm
         '
         'butClose
         '
-        Me.butClose.AccessibleRole = System.Windows.Forms.AccessibleRole.Equation
+        Me.butClose.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
         Me.butClose.Location = New System.Drawing.Point(437, 121)
         Me.butClose.Name = "butClose"
         Me.butClose.Size = New System.Drawing.Size(75, 23)
@@ -853,7 +853,7 @@ Partial Class AutoCurveSetupForm
         '
         'butLastCurve
         '
-        Me.butLastCurve.AccessibleRole = System.Windows.Forms.AccessibleRole.Equation
+        Me.butLastCurve.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
         Me.butLastCurve.Enabled = False
         Me.butLastCurve.Location = New System.Drawing.Point(88, 121)
         Me.butLastCurve.Name = "butLastCurve"
@@ -864,7 +864,7 @@ Partial Class AutoCurveSetupForm
         '
         'butSettings
         '
-        Me.butSettings.AccessibleRole = System.Windows.Forms.AccessibleRole.Equation
+        Me.butSettings.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
         Me.butSettings.Location = New System.Drawing.Point(169, 121)
         Me.butSettings.Name = "butSettings"
         Me.butSettings.Size = New System.Drawing.Size(75, 23)
@@ -883,7 +883,7 @@ Partial Class AutoCurveSetupForm
         '
         'butToggleView
         '
-        Me.butToggleView.AccessibleRole = System.Windows.Forms.AccessibleRole.Equation
+        Me.butToggleView.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
         Me.butToggleView.Location = New System.Drawing.Point(7, 120)
         Me.butToggleView.Name = "butToggleView"
         Me.butToggleView.Size = New System.Drawing.Size(75, 23)
