@@ -184,36 +184,39 @@ Public Class AutoFillSettingsForm
     End Sub
 
     Private Function GetName() As String
-        Dim nameForm As EnterTextForm = New EnterTextForm
-        nameForm.Text = "Enter Name for Auto-Fill"
+        Using nameForm As EnterTextForm = New EnterTextForm
+            nameForm.Text = "Enter Name for Auto-Fill"
 
-        Dim badName As Boolean = False
+            Dim badName As Boolean = False
 
-        ' Repeats until the name is neither blank nor already used; Cancel on either error returns
-        ' Nothing.
-        Do
-            ' The placeholder is selected so that typing replaces it.
-            nameForm.txtEntry.Text = "<enter name>"
-            nameForm.txtEntry.SelectAll()
+            ' Repeats until the name is neither blank nor already used; Cancel on either error returns
+            ' Nothing.
+            Do
+                ' The placeholder is selected so that typing replaces it.
+                nameForm.txtEntry.Text = "<enter name>"
+                nameForm.txtEntry.SelectAll()
 
-            nameForm.ShowDialog()
-
-            badName = False
-            If nameForm.txtEntry.Text = "" Then
-                badName = True
-                If MessageBox.Show("Name cannot be blank", "Name Error", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1) <> DialogResult.Retry Then
+                If nameForm.ShowDialog() = DialogResult.Cancel Then
                     Return Nothing
                 End If
-            ElseIf AutoFillSetups.FindByName(nameForm.txtEntry.Text) IsNot Nothing Then
-                badName = True
-                If MessageBox.Show("Name must be unique.", "Name Error", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1) <> DialogResult.Retry Then
-                    Return Nothing
+
+                badName = False
+                If nameForm.txtEntry.Text = "" Then
+                    badName = True
+                    If MessageBox.Show("Name cannot be blank", "Name Error", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1) <> DialogResult.Retry Then
+                        Return Nothing
+                    End If
+                ElseIf AutoFillSetups.FindByName(nameForm.txtEntry.Text) IsNot Nothing Then
+                    badName = True
+                    If MessageBox.Show("Name must be unique.", "Name Error", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1) <> DialogResult.Retry Then
+                        Return Nothing
+                    End If
                 End If
-            End If
 
-        Loop While badName
+            Loop While badName
 
-        Return nameForm.txtEntry.Text
+            Return nameForm.txtEntry.Text
+        End Using
     End Function
 
     Private Sub UpdateContrastMode()
