@@ -114,6 +114,11 @@ Public Class CategoryComboBox
         ' The edit row maps to Unfiled; other rows return their own name.
         If index = CategoryComboBox.EDIT_CAT_NUM Then
             Return CategoryEntry.UNFILED_CAT_NAME
+        ElseIf SelectedItem Is Nothing Then
+            If index = CategoryEntry.ALL_CAT_NUM Then
+                Return CategoryEntry.ALL_CAT_NAME
+            End If
+            Return CategoryEntry.UNFILED_CAT_NAME
         Else
             Return CType(SelectedItem, CategoryEntry).Name
         End If
