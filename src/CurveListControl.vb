@@ -26,6 +26,7 @@ Public Class CurveListControl
     Private m_ControlHelper As New ControlHelper()
 
     Private m_CurveListView As CurveListView
+    Private m_DeletingSelection As Boolean = False
 #End Region
 
 #Region "Constructors"
@@ -416,10 +417,19 @@ Public Class CurveListControl
     End Sub
 
     Private Sub DataGrid_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles DataGrid.UserDeletingRow
-        Delete()
+        ' The grid raises this once per selected row; handle the whole selection only once.
+        If Not m_DeletingSelection Then
+            m_DeletingSelection = True
+            Me.BeginInvoke(New MethodInvoker(AddressOf ResetDeletingSelection))
+            Delete()
+        End If
         ' Prevent Underlying Data from Being deleted
         ' from the DataView Object.
         e.Cancel = True
+    End Sub
+
+    Private Sub ResetDeletingSelection()
+        m_DeletingSelection = False
     End Sub
 
 #End Region
