@@ -69,8 +69,8 @@ End Enum
    End Property
 
 
-   Public Function Clone() As CurveViewDescriptor
-      Return CType(Cloner.CloneObject(Me), CurveViewDescriptor)
+   Public Function Clone() As CurveListProperties
+      Return CType(Cloner.CloneObject(Me), CurveListProperties)
    End Function
 
    Private Function ICloneable_Clone() As Object Implements System.ICloneable.Clone
