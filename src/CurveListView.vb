@@ -221,8 +221,14 @@ Public Class CurveListView
 
          Case System.ComponentModel.ListChangedType.ItemAdded
             ' NewIndex refers to the source list, which is why the curve is read from there. It
-            ' is appended at the end of this view.
-            Me.Add(m_SourceList(e.NewIndex))
+            ' is added only if it passes the category filter, and an active sort is reapplied.
+            Dim addedCurve As IVCurve = m_SourceList(e.NewIndex)
+            If m_Filter Is Nothing OrElse m_Filter = "" OrElse addedCurve.CategoryNumber = CInt(m_Filter) Then
+               Me.Add(addedCurve)
+               If _isSorted Then
+                  Me.ApplySortCore(Me.SortPropertyCore, Me.SortDirectionCore)
+               End If
+            End If
          Case System.ComponentModel.ListChangedType.ItemDeleted
             ' By the time ItemDeleted arrives the curve is already gone from the source, so it
             ' is taken from the curve stored by ListDeletingEvent.
