@@ -136,7 +136,7 @@ Public Class CurveTab
    End Sub
 
    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-      If m_CurveCtl IsNot Nothing Then
+      If disposing AndAlso m_CurveCtl IsNot Nothing Then
          m_CurveCtl.Dispose()
          m_CurveCtl = Nothing
       End If
