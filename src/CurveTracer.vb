@@ -90,8 +90,8 @@ Public Class CurveTracer : Implements IDisposable
     Dim m_Cflag As Boolean = False
     Dim m_Connected As Boolean = False
     Dim m_VersionText As String = CurveTracer.DefaultVersionString
-    Dim m_VlowText As String = CurveTracer.DefaultHighVoltRangeString
-    Dim m_VhighText As String = CurveTracer.DefaultLowVOltRangeString
+    Dim m_VlowText As String = CurveTracer.DefaultLowVOltRangeString
+    Dim m_VhighText As String = CurveTracer.DefaultHighVoltRangeString
     Dim m_AmpLowText As String = CurveTracer.DefaultLowAmpRangeString
     Dim m_AmpHighText As String = CurveTracer.DefaultHighAmpRangeString
 
@@ -577,6 +577,7 @@ Public Class CurveTracer : Implements IDisposable
                 response = m_CommPort.ReadBytes(SIZE_OF_CURVE_DATA)
             Catch ex As Exception
                 Dim DeBUgCode As Integer = 1
+                Throw
             End Try
 
             'This chunk of code sets the Voc
@@ -966,8 +967,8 @@ Public Class CurveTracer : Implements IDisposable
             m_Vlow = 150.0
             m_Ihigh = 100.0
             m_Ilow = 10.0
-            m_TC1_Type = Me.GetLine(ONE_SECOND_TIMEOUT)
-            m_TC2_Type = Me.GetLine(ONE_SECOND_TIMEOUT)
+            m_TC1_Type = "T"
+            m_TC2_Type = "T"
             Return
         End If
 
@@ -1042,8 +1043,11 @@ Public Class CurveTracer : Implements IDisposable
                         Exit For
                     End If
                     ' A count of 2 keeps any tabs inside the value. A line with no tab splits into
-                    ' one element, and tokens(1) throws.
+                    ' one element and is skipped.
                     tokens = line.Split(New Char() {ControlChars.Tab}, 2)
+                    If (tokens.Length < 2) Then
+                        Continue For
+                    End If
                     Tag = tokens(0)
                     TagValue = tokens(1)
 
@@ -1166,9 +1170,9 @@ Public Class CurveTracer : Implements IDisposable
         End If
 
         CheckBusy()
+        ReadScales(V_scale, V_Gain, I_scale, I_Gain)
         m_Busy = True
         Try
-            ReadScales(V_scale, V_Gain, I_scale, I_Gain)
 
             ClearBuffer()
             m_CommPort.Write("B," & Str(V_Gain) & "," & Str(I_Gain) & vbCr)
@@ -1311,7 +1315,7 @@ Public Class CurveTracer : Implements IDisposable
             cjc_offset = Me.GetDouble(rc)
 
             'This chunk of code gets the TC_Type
-            TC_Type = "" & response(21)
+            TC_Type = "" & Chr(response(21))
 
             Me.GetPrompt(ONE_SECOND_TIMEOUT)
         Finally
@@ -1366,6 +1370,7 @@ Public Class CurveTracer : Implements IDisposable
         m_Busy = True
         Try
             CheckConnection()
+            Return True
 
         Catch ex As Exception
 
@@ -1668,7 +1673,7 @@ Public Class CurveTracer : Implements IDisposable
 
     End Function
     ''' <summary>
-    ''' Builds a simulated diode-shaped curve and appends it to cd.Points without clearing the list.
+    ''' Builds a simulated diode-shaped curve in cd.Points, replacing any earlier points.
     ''' </summary>
     Private Sub GetDummyCurveData(ByVal Range As AmpRange, ByVal cd As CurveDataType)
         Dim Volts As Double, Amps As Double, Isc As Double
@@ -1690,6 +1695,7 @@ Public Class CurveTracer : Implements IDisposable
         Isc = 1.0 / (Math.Exp(Temp) - 1.0)
         Temp = Temp / cd.Voc
 
+        cd.Points.Clear()
         ' 0 To NumPoints gives NumPoints + 1 points, running from 0 V up to about Voc.
         For loop1 = 0 To NumPoints
             Amps = cd.Isc * (1.0 + Isc * (1.0 - Math.Exp(Temp * Volts)))
