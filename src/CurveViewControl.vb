@@ -686,27 +686,31 @@ Public Class CurveViewControl
     End Sub
 
     Private Sub txtIrrad1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIrrad1.DoubleClick
-        Dim idlg As New InfoPopupDialog(Curve.Irrad1.InfoText)
-        idlg.Text = "Irradiance 1"
-        idlg.ShowDialog()
+        Using idlg As New InfoPopupDialog(Curve.Irrad1.InfoText)
+            idlg.Text = "Irradiance 1"
+            idlg.ShowDialog()
+        End Using
     End Sub
 
     Private Sub txtIrrad2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIrrad2.DoubleClick
-        Dim idlg As New InfoPopupDialog(Curve.Irrad2.InfoText)
-        idlg.Text = "Irradiance 2"
-        idlg.ShowDialog()
+        Using idlg As New InfoPopupDialog(Curve.Irrad2.InfoText)
+            idlg.Text = "Irradiance 2"
+            idlg.ShowDialog()
+        End Using
     End Sub
 
     Private Sub txtTemp1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTemp1.DoubleClick
-        Dim idlg As New InfoPopupDialog(Curve.Temp1.InfoText)
-        idlg.Text = "Temperature 1"
-        idlg.ShowDialog()
+        Using idlg As New InfoPopupDialog(Curve.Temp1.InfoText)
+            idlg.Text = "Temperature 1"
+            idlg.ShowDialog()
+        End Using
     End Sub
 
     Private Sub txtTemp2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTemp2.DoubleClick
-        Dim idlg As New InfoPopupDialog(Curve.Temp2.InfoText)
-        idlg.Text = "Temperature 2"
-        idlg.ShowDialog()
+        Using idlg As New InfoPopupDialog(Curve.Temp2.InfoText)
+            idlg.Text = "Temperature 2"
+            idlg.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
