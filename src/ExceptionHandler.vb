@@ -32,7 +32,7 @@ Public Class ExceptionHandler
         ' No box is shown, so the choice logged is always None. The text is returned for the
         ' caller to display.
         chos = ProcessException(ex, exList, msg, False)
-        If LogIt Then
+        If LogIt AndAlso Not exList Is Nothing Then
             WriteLogEntry(NewLogEntry(exList, chos), LogFilePath)
         End If
         ' Returns "" when ex is Nothing, because ProcessException leaves the message untouched.
