@@ -14,7 +14,7 @@ Public Class ExtDataGrid
     Public MoveRangeMin As Integer = 0
     Public MoveRangeMax As Integer = 1000
     Private m_HasMoreRowsToDraw As Boolean = False
-    Private m_NextRowToDraw As Integer
+    Private m_NextRowToDraw As Integer = -1
     Private m_OnlyDrawSelectedRows As Boolean = False
     ''' <summary>
     ''' Row count. Returns the total number of rows in the DataGridView
@@ -286,7 +286,10 @@ Public Class ExtDataGrid
         ' Compares the sample's width on screen with its width on the target Graphics. The font
         ' then shrinks by the same factor as the cells, whatever the target's units or resolution.
         ' For example, equal widths and a multiplier of 0.5 give a half-size font.
-        Dim origCellSize As SizeF = Me.CreateGraphics.MeasureString(sample, curFont)
+        Dim origCellSize As SizeF
+        Using screenGraphics As Graphics = Me.CreateGraphics
+            origCellSize = screenGraphics.MeasureString(sample, curFont)
+        End Using
         Dim scaledCellSize As SizeF = g.MeasureString(sample, curFont)
         fontSizeMultiplier = (fontMultiplier * origCellSize.Width) / scaledCellSize.Width
 
@@ -412,13 +415,17 @@ Public Class ExtDataGrid
         Next
         ' Bottom border under the last drawn row.
         g.DrawLine(System.Drawing.Pens.Black, r.X, rect.Y, r.Right, rect.Y)
+        scaledFont.Dispose()
+        scaledHeaderFont.Dispose()
+        sf.Dispose()
         Return r
 
     End Function
 
     Public Sub MoveColumn(ByVal sourceCol As Integer, ByVal destCol As Integer)
-        Columns.Insert(destCol, Columns(sourceCol))
-        Columns.Remove(Columns(sourceCol))
+        Dim movedCol As DataGridViewColumn = Columns(sourceCol)
+        Columns.Remove(movedCol)
+        Columns.Insert(destCol, movedCol)
     End Sub
 
     ''' <summary>
