@@ -115,10 +115,6 @@ Public Class XmlHelper
             Next
         End If
 
-        If formatFlags.IndentElements Then
-            tmpString.Append(Chr(9))
-        End If
-
         ' A missing label falls back to the element name. An empty label gives only a line break
         ' with no caption.
         Dim labelText As String = reader.GetAttribute("label")
@@ -132,11 +128,16 @@ Public Class XmlHelper
             tmpString.Append(Chr(13) + Chr(10) + reader.Name + Chr(9))
         End If
 
+        If formatFlags.IndentElements Then
+            tmpString.Insert(2, Chr(9))
+        End If
+
         ' Children are built into tmpString rather than str so an excluded parent can discard them
         ' all at once.
+        Dim isEmptyElement As Boolean = reader.IsEmptyElement
         reader.ReadStartElement()
 
-        While reader.NodeType <> XmlNodeType.EndElement
+        While Not isEmptyElement AndAlso reader.NodeType <> XmlNodeType.EndElement
             If reader.EOF Then Exit Function
 
             Select Case reader.NodeType
@@ -154,7 +155,7 @@ Public Class XmlHelper
             End Select
         End While
 
-        reader.ReadEndElement()
+        If Not isEmptyElement Then reader.ReadEndElement()
 
         If TestExclude = False Then
             str.Append(tmpString.ToString)
