@@ -153,7 +153,9 @@ Public Class IV_CurveController
                 CommandProcessor.DisableAutoRead()
             End If
         Catch ex As Exception
-
+            CommandProcessor.DisableAutoRead()
+            Dim h As New ExceptionHandler
+            h.LogExceptionWithUserResponse(ex)
         End Try
     End Sub
 
