@@ -120,7 +120,7 @@ Partial Public Class ImportForm
     Private Sub DataDocument_CurveImported(ByVal sender As IvDataDocument, ByVal e As ImportCurvesEventArgs) Handles DataDocument.CurveImported
         ' The maximum changes only when a positive total is reported. Until then m_NumberOfCurves
         ' stays -1 and the label shows a count with no "of N".
-        If e.NumberOfCurves <> pbarProgress.Maximum AndAlso e.NumberOfCurves > 0 Then
+        If e.NumberOfCurves > 0 Then
             pbarProgress.Maximum = e.NumberOfCurves
             m_NumberOfCurves = e.NumberOfCurves
         End If
@@ -128,9 +128,9 @@ Partial Public Class ImportForm
         Dim c As Integer = e.CurveCount
         If (c < 0) Then c = m_CurveCount
         If (m_NumberOfCurves > 0) Then
-            lblCountDisplay.Text = "Imported Curve " & m_CurveCount.ToString & " of " & m_NumberOfCurves.ToString
+            lblCountDisplay.Text = "Imported Curve " & c.ToString & " of " & m_NumberOfCurves.ToString
         Else
-            lblCountDisplay.Text = "Imported Curve " & m_CurveCount.ToString
+            lblCountDisplay.Text = "Imported Curve " & c.ToString
         End If
         lblCountDisplay.Refresh()
         ' The bar wraps when full. For example, with a maximum of 10, the 11th curve resets it to
