@@ -140,9 +140,9 @@ Imports System.Xml
     End Sub
 
     Public Sub WriteXml(ByVal writer As System.Xml.XmlWriter) Implements IXmlSerializable.WriteXml
-        writer.WriteElementString("Value", m_Value.ToString)
-        writer.WriteElementString("Vmeas", m_Vmeas.ToString)
-        writer.WriteElementString("Tmeas", m_Tmeas.ToString)
+        writer.WriteElementString("Value", XmlConvert.ToString(m_Value))
+        writer.WriteElementString("Vmeas", XmlConvert.ToString(m_Vmeas))
+        writer.WriteElementString("Tmeas", XmlConvert.ToString(m_Tmeas))
         writer.WriteElementString("InputSource", m_InputSource.ToString)
         If (Me.InputSource = Irradiance.InputSourceEnum.PYRANOMETER) Then
             writer.WriteStartElement("Pyranometer")
