@@ -814,6 +814,7 @@ Public Class MultiPlot
 
         ' Both lists are cleared together, because every CurvePlot refers to series in the pane's
         ' CurveList.
+        Me.m_CurrentSelection = Nothing
         Me.GraphPane.CurveList.Clear()
         Me.CurvePlots.Clear()
         Me.Refresh()
@@ -857,10 +858,12 @@ Public Class MultiPlot
 
         ' The order is Open, Empty, Add, Close. The clipboard must be open before emptying or
         ' adding, and closed afterwards so other programs can use it.
-        ClipboardMetafileHelper.OpenClipboard(Me.Handle)
-        ClipboardMetafileHelper.EmptyClipboard()
-        ClipboardMetafileHelper.AddEnhMetafileToClipboard(mf)
-        ClipboardMetafileHelper.CloseClipboard()
+        If ClipboardMetafileHelper.OpenClipboard(Me.Handle) Then
+            If ClipboardMetafileHelper.EmptyClipboard() Then
+                ClipboardMetafileHelper.AddEnhMetafileToClipboard(mf)
+            End If
+            ClipboardMetafileHelper.CloseClipboard()
+        End If
 
     End Sub
 
@@ -1193,6 +1196,7 @@ Public Class MultiPlot
         Dim focusColor As Color = Color.FromArgb(25, Color.Black)
         Dim myBrush As New SolidBrush(focusColor)
         e.Graphics.FillRectangle(myBrush, Me.ClientRectangle)
+        myBrush.Dispose()
 
     End Sub
 
@@ -1227,6 +1231,8 @@ Public Class MultiPlot
         g.FillRectangle(myBrush, xLeft, yBottom - CInt((SELECTION_BLOCK_SIZE + Me.ClientRectangle.Height) / 2), _
                         SELECTION_BLOCK_SIZE, SELECTION_BLOCK_SIZE)
         g.DrawRectangle(p, xLeft, yTop, xRight - xLeft, yBottom - yTop)
+        myBrush.Dispose()
+        p.Dispose()
 
 
     End Sub
@@ -1389,14 +1395,16 @@ Public Class MultiPlot
 
                 Dim mousePt As Point = Me.PointToClient(New Point(MousePosition.X, MousePosition.Y))
 
-                If Me.GraphPane.FindNearestObject(mousePt, Me.CreateGraphics(), responseObject, itemIndex) Then
-                    ' An exact type test is used, so a hit on an axis, the legend or a LineItem
-                    ' subclass counts as a miss.
-                    If responseObject.GetType() Is GetType(LineItem) Then
-                        hitLine = responseObject
-                        crvPlot = hitLine.Tag
+                Using gfx As Graphics = Me.CreateGraphics()
+                    If Me.GraphPane.FindNearestObject(mousePt, gfx, responseObject, itemIndex) Then
+                        ' An exact type test is used, so a hit on an axis, the legend or a LineItem
+                        ' subclass counts as a miss.
+                        If responseObject.GetType() Is GetType(LineItem) Then
+                            hitLine = responseObject
+                            crvPlot = hitLine.Tag
+                        End If
                     End If
-                End If
+                End Using
 
 
                 If hitLine Is Nothing Then 'deselect
@@ -1450,14 +1458,16 @@ Public Class MultiPlot
         ' GraphPane is determined by the Pane property of the
         ' ZedGraph control. FindNearestObject is based on the CreateGraphics 
         ' method, so no need to specify another Graphics reference
-        If Me.GraphPane.FindNearestObject(point1, Me.CreateGraphics(), responseObject, itemIndex) Then
-            If responseObject.GetType() Is GetType(LineItem) Then
-                Dim clickedObject As ZedGraph.LineItem = responseObject
+        Using gfx As Graphics = Me.CreateGraphics()
+            If Me.GraphPane.FindNearestObject(point1, gfx, responseObject, itemIndex) Then
+                If responseObject.GetType() Is GetType(LineItem) Then
+                    Dim clickedObject As ZedGraph.LineItem = responseObject
 
-                hitLine = clickedObject
-                crvPlot = hitLine.Tag
+                    hitLine = clickedObject
+                    crvPlot = hitLine.Tag
+                End If
             End If
-        End If
+        End Using
         ' All MouseDoubleClick handlers MUST return FALSE
         If hitLine IsNot Nothing Then
             Dim args As MultiPlotEventArgs = New MultiPlotEventArgs()
@@ -1554,6 +1564,7 @@ Public Class MultiPlot
                     ' was passed in.
                     Dim hRes As IntPtr = SetClipboardData(CF_ENHMETAFILE, hEMF2)
                     bResult = hRes.Equals(hEMF2)
+                    If Not bResult Then DeleteEnhMetaFile(hEMF2)
 
                 End If
 
