@@ -41,6 +41,7 @@ Public Class MyPrintPreviewDialog
          ' The first call removes the designer's control; later calls drop the previous preview so
          ' a fresh control renders the document again.
          Panel2.Controls.Remove(previewControl)
+         previewControl.Dispose()
       Catch ex As Exception
       End Try
 
