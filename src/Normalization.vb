@@ -576,8 +576,8 @@ Imports System.Text
             fitPoints = New List(Of CurveTracer.IVpair)
             fitLength = 0
             I = 1
-            'determine out how many points fit within the defined percentage of the length of the curve. ensure that at least 3 points are chosen
-            While fitLength < length * IscInterpolatePercentage Or fitPoints.Count < 3
+            'determine out how many points fit within the defined percentage of the length of the curve. choose at least 3 points where the curve has enough segments
+            While (fitLength < length * IscInterpolatePercentage Or fitPoints.Count < 3) And I < points.Count
                 p1 = points(I - 1)
                 p2 = points(I)
                 fitPoints.Add(p1)
@@ -625,8 +625,8 @@ Imports System.Text
             fitPoints = New List(Of CurveTracer.IVpair)
             fitLength = 0
             I = 2
-            'determine out how many points fit within the defined percentage of the length of the curve. ensure that at least 3 points are chosen
-            While fitLength < length * VocInterpolatePercentage Or fitPoints.Count < 3
+            'determine out how many points fit within the defined percentage of the length of the curve. choose at least 3 points where the curve has enough segments
+            While (fitLength < length * VocInterpolatePercentage Or fitPoints.Count < 3) And I <= points.Count
                 p1 = points(points.Count + 1 - I)
                 p2 = points(points.Count - I)
                 fitPoints.Add(p1)
@@ -634,7 +634,9 @@ Imports System.Text
                 I += 1
             End While
 
-            ComputeQuadraticLeastSquaresFit(fitPoints, a, b, c)
+            If fitPoints.Count >= 3 Then
+                ComputeQuadraticLeastSquaresFit(fitPoints, a, b, c)
+            End If
             det = b ^ 2 - (4 * a * c)
             If a < 0 And det > 0 Then
                 vocDiode = (-b - Math.Sqrt(det)) / (2 * a)
