@@ -207,6 +207,9 @@ Partial Public Class NormalizeSetupForm
         chmForm.IsHighContrastMode = IsHighContrastMode
         myForm.Show()
         pnlNorm.Controls.Remove(SettingsForm)
+        If SettingsForm IsNot Nothing Then
+            SettingsForm.Dispose()
+        End If
         Me.SettingsForm = myForm
 
         chkInterpolateIsc.Checked = myNorm.InterpolateIsc
