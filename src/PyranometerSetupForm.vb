@@ -34,6 +34,7 @@ Public Class PyranometerSetupForm
 
             'Retrieve the binding currency Manager
             Dim _bindingCurrency As BindingManagerBase = Me.grdPyra.BindingContext(Me.grdPyra.DataSource)
+            If _bindingCurrency.Position < 0 Then Return Nothing
             Return _bindingCurrency.Current
 
         End Get
@@ -300,7 +301,10 @@ Public Class PyranometerSetupForm
     End Sub
 
     Private Sub butRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butRemove.Click
-        DeletePyranometer(CurrentGridSelection)
+        Dim _Selected As Pyranometer = CurrentGridSelection
+        If _Selected IsNot Nothing Then
+            DeletePyranometer(_Selected)
+        End If
     End Sub
 
     ''' <summary>
