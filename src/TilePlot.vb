@@ -220,7 +220,12 @@ Public Class TilePlot
         Try
             ' Clearing raises ControlRemoved for each tile, which detaches its handlers. The Add
             ' below raises ControlAdded, which attaches them to the new tiles.
+            Dim oldControls(Controls.Count - 1) As Control
+            Controls.CopyTo(oldControls, 0)
             Controls.Clear()
+            For Each oldControl As Control In oldControls
+                oldControl.Dispose()
+            Next oldControl
             ' Create internal CurveList
             m_CurveList = New CurveList
             For Each curvePlot In mPlot.CurvePlots
