@@ -86,8 +86,10 @@ Public Class TracerCommandProcessor
         ' Static locals in an instance method are kept per processor instance. Ticks that arrive
         ' while TIMER_THREAD_REENTRY_LIMIT reads are already running return at once and are not
         ' queued, so a slow tracer does not pile up pool threads waiting on its lock.
-        If (s_Count >= TIMER_THREAD_REENTRY_LIMIT) Then Exit Sub
-        s_Count += 1
+        If (Threading.Interlocked.Increment(s_Count) > TIMER_THREAD_REENTRY_LIMIT) Then
+            Threading.Interlocked.Decrement(s_Count)
+            Exit Sub
+        End If
 
         ' Create a state object that will be passed to the queued task
         Dim args As CallbackState = New CallbackState(Nothing, cb)
@@ -96,7 +98,7 @@ Public Class TracerCommandProcessor
         ReadIrradsAndTemps(args)
 
         ' Finally, decrement the reentry count
-        s_Count -= 1
+        Threading.Interlocked.Decrement(s_Count)
     End Sub
     Public Sub DisableAutoRead()
         ' This method is called from the GUI thread - no need to 
