@@ -300,11 +300,13 @@ Public Class ViewDataPointsDialog
         ' Rows 2-18 run from Date through Temp 2. Name and Curve ID stay visible, as do the blank
         ' row and the heading. This must run after PopulateDataGrid has built the rows, and it
         ' depends on the label order there.
-        For r = 2 To 18
+        For r = 2 To Math.Min(18, grdDataGrid.RowCount - 1)
             grdDataGrid.Rows(r).Visible = show
         Next r
         ' Refits the label column to the rows that are now visible.
-        grdDataGrid.AutoResizeColumn(0)
+        If grdDataGrid.ColumnCount > 0 Then
+            grdDataGrid.AutoResizeColumn(0)
+        End If
         Me.chkShowParameters.Checked = show
     End Sub
 
