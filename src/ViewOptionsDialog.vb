@@ -76,7 +76,7 @@ Public Class ViewOptionsDialog
                     m_LegendList.Add(Legend)
                 End If
             Next
-            cmbLegendSource.DataSource = m_LegendList
+            cmbLegendSource.DataSource = New List(Of DisplayValueType)(m_LegendList)
             cmbLegendSource.DisplayMember = "Display"
             cmbLegendSource.ValueMember = "Value"
             cmbLegendSource.SelectedIndex = 0
