@@ -275,6 +275,8 @@ Public Class WorkSheetForm
             Text = Path.GetFileName(Me.Filename)
         Catch exp As Exception
             Dim errorCode As Integer = 1
+            ExceptionHandler.LogExceptionWithUserResponse(exp)
+            Return
         Finally
             Cursor.Current = Cursors.Default
         End Try
@@ -834,6 +836,7 @@ Public Class WorkSheetForm
         ' The footer shares the page number's baseline, so both are drawn in the same band of the
         ' bottom margin.
         e.Graphics.DrawString(mySetting.Footer, headerFont, headerBrush, CSng((e.MarginBounds.Right + e.MarginBounds.Left - offset) / 2), CSng((e.PageBounds.Bottom - (e.PageBounds.Bottom - e.MarginBounds.Bottom) / 2)))
+        headerFont.Dispose()
         ' The target is chosen by type name. A NewCurveViewControl does not match the
         ' CurveViewControl name, so each control type reaches only its own branch.
         Dim typeName As String = m_PrintingState.WhatIsPrinting.GetType.Name
