@@ -290,10 +290,10 @@ Public Class Pyranometer
     Public Sub WriteXml(ByVal writer As XmlWriter) Implements IXmlSerializable.WriteXml
         writer.WriteElementString("Name", m_Name)
         writer.WriteElementString("SerialNumber", m_SerialNumber)
-        writer.WriteElementString("Vo", m_Vo.ToString)
-        writer.WriteElementString("Alpha", m_Alpha.ToString)
-        writer.WriteElementString("To", m_To.ToString)
-        writer.WriteElementString("Eo", m_Eo.ToString)
+        writer.WriteElementString("Vo", XmlConvert.ToString(m_Vo))
+        writer.WriteElementString("Alpha", XmlConvert.ToString(m_Alpha))
+        writer.WriteElementString("To", XmlConvert.ToString(m_To))
+        writer.WriteElementString("Eo", XmlConvert.ToString(m_Eo))
         writer.WriteElementString("TempSource", m_TempSource.ToString)
         ' WriteValue writes the Boolean in XML form, which ReadElementContentAsBoolean parses
         ' back.

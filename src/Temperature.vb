@@ -70,7 +70,7 @@
     End Sub
 
     Public Sub WriteXml(ByVal writer As System.Xml.XmlWriter) Implements System.Xml.Serialization.IXmlSerializable.WriteXml
-        writer.WriteElementString("Value", m_Value.ToString)
+        writer.WriteElementString("Value", System.Xml.XmlConvert.ToString(m_Value))
         writer.WriteElementString("InputSource", m_InputSource.ToString)
     End Sub
 #End Region
