@@ -55,15 +55,16 @@ Public Class EditCategoryForm
     End Sub
 
     ''' <summary>
-    ''' Returns the trimmed name typed in, or an empty string when none was typed or the name is
-    ''' refused. A name is refused when another entry, or a selector row, already has it in any case.
+    ''' Returns the trimmed name typed in, or an empty string when none was typed, the dialog was
+    ''' closed without OK or the name is refused. A name is refused when another entry, or a
+    ''' selector row, already has it in any case.
     ''' </summary>
     Private Function AskName(ByVal title As String, ByVal entry As CategoryEntry) As String
         Dim entryForm As New EnterTextForm
         entryForm.Text = title
         entryForm.txtEntry.Text = ""
         If entry IsNot Nothing Then entryForm.txtEntry.Text = entry.Name
-        entryForm.ShowDialog(Me)
+        If entryForm.ShowDialog(Me) <> DialogResult.OK Then entryForm.txtEntry.Text = ""
         Dim name As String = entryForm.txtEntry.Text.Trim
         entryForm.Dispose()
         If name = "" Then Return name
