@@ -49,20 +49,37 @@ Public Class FileTests
         Dim doc As IvDataDocument = IvDataDocument.Load(file)
         Assert.Equal(1, doc.Curves.Count)
         AssertSameCurve(ImportCurve().Curves(0), doc.Curves(0))
+
+        ' A save that fails shows its error and leaves the worksheet unsaved.
+        sheet = New WorkSheetForm(doc)
+        sheet.Dirty = True
+        Using boxes As New MessageBoxCloser
+            sheet.SaveAs(Path.Combine(file, "missing", "x.ivd"))
+            Assert.Single(boxes.Captions)
+        End Using
+        Assert.True(sheet.Dirty)
+        sheet.Close()
     End Sub
 
     <Theory>
-    <InlineData(IvDataDocument.ExportFileTypes.XML, ".xml")>
-    <InlineData(IvDataDocument.ExportFileTypes.IVM, ".ivm")>
-    <InlineData(IvDataDocument.ExportFileTypes.IVA, ".iva")>
-    Public Sub ExportedCurvesImportTheSame(ByVal kind As IvDataDocument.ExportFileTypes, ByVal ext As String)
+    <InlineData(IvDataDocument.ExportFileTypes.XML, ".xml", "")>
+    <InlineData(IvDataDocument.ExportFileTypes.XML, ".xml", "de-DE")>
+    <InlineData(IvDataDocument.ExportFileTypes.IVM, ".ivm", "")>
+    <InlineData(IvDataDocument.ExportFileTypes.IVA, ".iva", "")>
+    Public Sub ExportedCurvesImportTheSame(ByVal kind As IvDataDocument.ExportFileTypes, ByVal ext As String, ByVal culture As String)
         NewAppDataFolder()
+        Dim before As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        If culture <> "" Then Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
         CopySchemaBesideRunner()
         Dim source As IvDataDocument = ImportCurve()
         Dim file As String = WriteSample("", ext)
         source.Export(source.Curves, file, kind)
         Dim back As New IvDataDocument
-        Dim curves As CurveList = If(kind = IvDataDocument.ExportFileTypes.XML, back.ImportXmlData(file), back.ImportIvaData(file))
+        Dim curves As CurveList
+        Using boxes As New MessageBoxCloser
+            curves = If(kind = IvDataDocument.ExportFileTypes.XML, back.ImportXmlData(file), back.ImportIvaData(file))
+        End Using
+        Threading.Thread.CurrentThread.CurrentCulture = before
         Assert.Equal(1, curves.Count)
         AssertSameCurve(source.Curves(0), curves(0))
     End Sub

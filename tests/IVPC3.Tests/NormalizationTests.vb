@@ -168,6 +168,25 @@ Public Class NormalizationTests
     End Sub
 
     <Fact>
+    Public Sub ThreePointCurveIsStillExtendedToIscAndVoc()
+        Dim doc As New IvDataDocument
+        Dim source As New IVCurve(doc)
+        source.AddPoint(1, 5)
+        source.AddPoint(10, 4)
+        source.AddPoint(20, 0.5)
+        source.Voc = 20
+        source.Isc = 5
+        source.Irrad1.Value = 1000
+        source.Temp1 = New Temperature(25)
+        Dim dest As IVCurve = doc.CreateNewCurveInitializedLike(source)
+        Dim norm As New NormAprox
+        norm.Normalize(source, dest)
+        Assert.Equal(5, dest.NumPoints)
+        Assert.Equal(0, dest.Points(0).Volts)
+        Assert.Equal(0, dest.Points(4).Amps)
+    End Sub
+
+    <Fact>
     Public Sub QuickCurveIsAutoFilledThenAutoNormalized()
         NewAppDataFolder()
         PlugIn(WriteSample(PANEL, ".txt"))

@@ -133,6 +133,20 @@ Public Class ViewTests
             t.Dispose()
             Assert.Equal(21 + panel.NumPoints, rows)
             Assert.Equal(panel.Points(panel.NumPoints - 1).Volts, CDbl(lastVolts), 6)
+
+            ' A curve with no points opens the dialog with an empty grid.
+            ws.DataDocument.AddNewCurve().Name = "Empty"
+            tabs.SelectedIndex = 0
+            Application.DoEvents()
+            SelectRows(ws, "Empty")
+            rows = -1
+            Dim closer As Timer = WhenShown(GetType(ViewDataPointsDialog), Sub(f)
+                                                                               rows = Find(Of DataGridView)(f, "grdDataGrid").RowCount
+                                                                               Click(f, "Cancel_Button")
+                                                                           End Sub)
+            ClickMenu(frm, "ViewDataPointsToolStripMenuItem")
+            closer.Dispose()
+            Assert.Equal(0, rows)
         Finally
             Quit(frm)
         End Try
@@ -291,6 +305,9 @@ Public Class ViewTests
             Dim selector As CategoryComboBox = Find(Of CategoryComboBox)(ws.DataList, "catCatSel")
             selector.SelectedCatNum = panel.CategoryNumber
             Assert.Equal("Panel One", RowNames(ws))
+            ' A curve added in another category stays out of the filtered list.
+            ws.DataDocument.ImportIvaData(WriteSample(TWO_IVM, ".ivm"))
+            Assert.Equal("Panel One", RowNames(ws))
 
             Dim renamed As String = Nothing
             Dim unfiledEditable As Boolean = True
@@ -326,7 +343,7 @@ Public Class ViewTests
             Assert.Single(ws.DataDocument.Categories)
             Assert.Equal(CategoryEntry.UNFILED_CAT_NUM, panel.CategoryNumber)
             Assert.Equal(CategoryEntry.ALL_CAT_NAME, selector.Text)
-            Assert.Equal("Panel One,A,B", RowNames(ws))
+            Assert.Equal("Panel One,A,B,A,B", RowNames(ws))
         Finally
             Quit(frm)
         End Try
