@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 6: auto curves, opened from the Curve menu as MainForm joins WorkSheetForm and
+''' Auto curves, opened from the Curve menu as MainForm joins WorkSheetForm and
 ''' AutoCurveSetupForm, with the stand-in tracer reading a panel file.
 ''' </summary>
 Public Class AutoCurveTests

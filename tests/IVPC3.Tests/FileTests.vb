@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 2, 3 and 4: worksheet files, import and export, as MainForm joins IvDataDocument,
+''' Worksheet files, import and export, as MainForm joins IvDataDocument,
 ''' WorkSheetForm and ImportForm.
 ''' </summary>
 Public Class FileTests

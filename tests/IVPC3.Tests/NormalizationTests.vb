@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 10, 11 and 12: normalization setup and Normalize Now, Auto Fill, pyranometer setup with
+''' Normalization setup and Normalize Now, Auto Fill, pyranometer setup with
 ''' live readings, as MainForm and WorkSheetForm join them.
 ''' </summary>
 Public Class NormalizationTests

@@ -1,6 +1,6 @@
 
 ''' <summary>
-''' Job 15: page setup, print preview and print, through MainForm's menu, its PrintDocument and the active
+''' Page setup, print preview and print, through MainForm's menu, its PrintDocument and the active
 ''' worksheet. Needs an installed printer (.ci/run adds the CUPS PDF printer).
 ''' </summary>
 Public Class PrintTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 5, 12, 13, 14 and 16 (window layout, high contrast, amp range toggle): the tracer as MainForm
+''' The tracer, window layout, high contrast and the amp range toggle, as MainForm
 ''' joins it (IV_CurveController, TracerCommandProcessor, CurveTracer, CommPort, FTDI_Port) with the
 ''' stand-in tracer of stubs/FTD2XX.vb, its error paths, and the exit prompt.
 ''' </summary>

@@ -1,6 +1,6 @@
 
 ''' <summary>
-''' Jobs 7, 8, 9 and the tabs of 16: curve views, multi-plots, the data list and the Tabs menu, run
+''' Curve views, multi-plots, the data list and the Tabs menu, run
 ''' through the worksheet's own menus as MainForm merges them.
 ''' </summary>
 Public Class ViewTests
