@@ -427,6 +427,7 @@ Public Class IvDataDocument
 
         ' Create a Binary Formatter object for de-serializing the data
         Dim serializer As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+        serializer.Binder = New PyranometerSettings.SettingsBinder(True)
 
         ' If we Successfully open the disk file, then Deserialize the data
         retList = DirectCast(serializer.Deserialize(fs), IvDataDocument)

@@ -539,6 +539,7 @@ Public Class MainForm
             Dim fs As FileStream = File.OpenRead(ConfigPath)
             Try
                 Dim bf As New BinaryFormatter
+                bf.Binder = New PyranometerSettings.SettingsBinder(True)
                 m_Config = CType(bf.Deserialize(fs), Configuration)
             Catch ex As Exception
                 m_Config = New Configuration

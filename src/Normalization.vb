@@ -791,6 +791,7 @@ Public Class NormalizationSettings
         Try
             filestream = System.IO.File.OpenRead(filename)
             Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+            bf.Binder = New PyranometerSettings.SettingsBinder(True)
             settings = CType(bf.Deserialize(filestream), NormalizationSettings)
         Finally
             If filestream IsNot Nothing Then

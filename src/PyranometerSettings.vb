@@ -106,9 +106,18 @@ Public Class PyranometerSettings
         Return Me.Clone()
     End Function
 
-    ' Only allows the types that make up a settings file to be deserialized
-    Private NotInheritable Class SettingsBinder
+    ' Only allows the types that make up a settings file to be deserialized. Worksheets,
+    ' normalization settings and the configuration pass ownTypes True: then any of the program's
+    ' own types passes, and what a worksheet holds besides: Guids, the Hashtable of column widths
+    ' and the Object items of its list of views.
+    Friend NotInheritable Class SettingsBinder
         Inherits SerializationBinder
+
+        Private ReadOnly m_OwnTypes As Boolean
+
+        Friend Sub New(Optional ByVal ownTypes As Boolean = False)
+            m_OwnTypes = ownTypes
+        End Sub
 
         Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
             ' With throwOnError False an unresolvable name yields Nothing. Either way, one
@@ -120,7 +129,7 @@ Public Class PyranometerSettings
             Return t
         End Function
 
-        Private Shared Function IsAllowed(ByVal t As Type) As Boolean
+        Private Function IsAllowed(ByVal t As Type) As Boolean
             ' An array is accepted only when its element type is, for example Pyranometer().
             If t.IsArray Then Return IsAllowed(t.GetElementType())
             If t.IsGenericType Then
@@ -136,7 +145,9 @@ Public Class PyranometerSettings
             ' IsPrimitive covers Double, Integer and Boolean, which hold the calibration values.
             Return t Is GetType(PyranometerSettings) OrElse t Is GetType(PyranometerInput) OrElse _
                 t Is GetType(Pyranometer) OrElse t Is GetType(PyranometerInput.TEMP_SOURCE) OrElse _
-                t.IsPrimitive OrElse t Is GetType(String)
+                t.IsPrimitive OrElse t Is GetType(String) OrElse (m_OwnTypes AndAlso _
+                (t.Assembly Is GetType(PyranometerSettings).Assembly OrElse t Is GetType(Guid) OrElse _
+                t Is GetType(Hashtable) OrElse t Is GetType(Object)))
         End Function
     End Class
 
