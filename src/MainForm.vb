@@ -287,8 +287,8 @@ Public Class MainForm
 		End If
 	End Sub
 	''' <summary>
-	''' SaveWorkSheet returns False only when it falls through to SaveWorkSheetAs and that refuses
-	''' the name. WorkSheetClosing uses False to keep the sheet open.
+	''' SaveWorkSheet returns False when the sheet is left unsaved: the save failed, or Save As was
+	''' refused or cancelled. WorkSheetClosing uses False to keep the sheet open.
 	''' </summary>
 	Private Function SaveWorkSheet(ByVal workSheet As WorkSheetForm) As Boolean
 		'--------------------------------------------------------------------------------
@@ -311,10 +311,12 @@ Public Class MainForm
 			If (writer IsNot Nothing) Then writer.Close()
 		End Try
 
-		Return True
+		' A failed save has shown its error and left the sheet dirty.
+		Return Not workSheet.Dirty
 	End Function
     ''' <summary>
-    ''' Save As refuses any name already used by an open worksheet and returns False.
+    ''' Save As refuses any name already used by an open worksheet and returns False, as it does
+    ''' when the dialog is cancelled or the save fails.
     ''' </summary>
     Private Function SaveWorkSheetAs(ByVal workSheet As WorkSheetForm) As Boolean
         '--------------------------------------------------------------------------------
@@ -345,9 +347,9 @@ Public Class MainForm
                 If (writer IsNot Nothing) Then writer.Close()
             End Try
         Else
-            Return True
+            Return False
         End If
-        Return True
+        Return Not workSheet.Dirty
     End Function
 	''' <summary>
 	''' The template properties are cloned, so edits to the new sheet leave the configuration
@@ -735,8 +737,9 @@ Public Class MainForm
 				If (result = DialogResult.Yes) Then
 					If (SaveWorkSheet(worksheet) = False) Then
 						e.Cancel = True
+					Else
+						RemoveWorksheetEventHandlers(worksheet)
 					End If
-					RemoveWorksheetEventHandlers(worksheet)
 				ElseIf (result = DialogResult.Cancel) Then
 					e.Cancel = True
 				Else

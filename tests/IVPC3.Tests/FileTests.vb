@@ -61,6 +61,61 @@ Public Class FileTests
         sheet.Close()
     End Sub
 
+    ''' <summary>
+    ''' Yes to the close prompt keeps a sheet that was not saved, and the next close asks again:
+    ''' Save As cancelled, Save As into a missing folder, and a save to the sheet's own file gone.
+    ''' </summary>
+    <Fact>
+    Public Sub YesToTheClosePromptKeepsASheetThatWasNotSaved()
+        NewAppDataFolder()
+        Dim frm As MainForm = StartWithNewWorksheet()
+        Dim sheet As WorkSheetForm = frm.ActiveWorksheet
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+        For Each saveAs As String In {Nothing, Path.Combine(folder, "x.ivd"), ""}
+            Dim ownFile As Boolean = saveAs IsNot Nothing AndAlso saveAs.Length = 0
+            If ownFile Then
+                Directory.CreateDirectory(folder)
+                sheet.SaveAs(Path.Combine(folder, "x.ivd"))
+                Directory.Delete(folder, True)
+                sheet.Dirty = True
+            End If
+            Dim asked As Boolean = False
+            WithSteps(Sub() sheet.Close(),
+                      Function() AnswerBox(DialogResult.Yes, asked),
+                      Function() ownFile OrElse AnswerSaveAs(saveAs),
+                      Function() saveAs Is Nothing OrElse AnswerBox(DialogResult.OK, False))
+            Assert.True(asked, saveAs)
+            Assert.False(sheet.IsDisposed, saveAs)
+            Assert.True(sheet.Dirty, saveAs)
+        Next
+        Quit(frm)
+    End Sub
+
+    Private Shared Function AnswerBox(ByVal answer As DialogResult, ByRef shown As Boolean) As Boolean
+        Dim box As Form = OpenForm(Nothing)
+        If box Is Nothing Then Return False
+        box.DialogResult = answer
+        shown = True
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Types the file name into Mono's Save As dialog and clicks Save, or cancels it for Nothing.
+    ''' </summary>
+    Private Shared Function AnswerSaveAs(ByVal fileName As String) As Boolean
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        For Each f As Form In Application.OpenForms
+            If f.Visible AndAlso f.GetType.Name = "DialogForm" Then
+                If fileName Is Nothing Then f.DialogResult = DialogResult.Cancel : Return True
+                Dim dialog As Object = f.GetType.GetField("owner", flags).GetValue(f)
+                CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = fileName
+                Click(CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button))
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
     <Theory>
     <InlineData(IvDataDocument.ExportFileTypes.XML, ".xml", "")>
     <InlineData(IvDataDocument.ExportFileTypes.XML, ".xml", "de-DE")>
