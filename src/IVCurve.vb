@@ -809,6 +809,7 @@ Imports System.Xml
                                                     If reader.LocalName = "Point" Then
                                                         Exit Do
                                                     End If
+                                                    reader.Read()
                                                 Else
                                                     reader.Read()
                                                 End If
@@ -824,6 +825,7 @@ Imports System.Xml
                                     If reader.LocalName = "Points" Then
                                         Exit Do
                                     End If
+                                    reader.Read()
                                 Else
                                     reader.Read()
                                 End If
