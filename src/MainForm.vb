@@ -341,8 +341,8 @@ Public Class MainForm
             Try
                 workSheet.SaveAs(SaveFileDialog.FileName)
                 ' This reads workSheet.Filename after SaveAs, so the recent list gets the new
-                ' name.
-                AddRecentFile(workSheet.Filename)
+                ' name. A failed save leaves the sheet dirty and adds nothing.
+                If Not workSheet.Dirty Then AddRecentFile(workSheet.Filename)
             Catch ex As Exception
                 If (writer IsNot Nothing) Then writer.Close()
             End Try

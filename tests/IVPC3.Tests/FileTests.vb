@@ -62,8 +62,9 @@ Public Class FileTests
     End Sub
 
     ''' <summary>
-    ''' Yes to the close prompt keeps a sheet that was not saved, and the next close asks again:
-    ''' Save As cancelled, Save As into a missing folder, and a save to the sheet's own file gone.
+    ''' Yes to the close prompt keeps a sheet that was not saved, the next close asks again, and the
+    ''' recent list stays empty: Save As cancelled, Save As into a missing folder, and a save to the
+    ''' sheet's own file gone.
     ''' </summary>
     <Fact>
     Public Sub YesToTheClosePromptKeepsASheetThatWasNotSaved()
@@ -88,6 +89,7 @@ Public Class FileTests
             Assert.False(sheet.IsDisposed, saveAs)
             Assert.True(sheet.Dirty, saveAs)
         Next
+        Assert.Empty(frm.Configuration.RecentWorksheetFiles)
         Quit(frm)
     End Sub
 
