@@ -106,16 +106,13 @@ Public Class FileTests
     ''' </summary>
     Private Shared Function AnswerSaveAs(ByVal fileName As String) As Boolean
         Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        For Each f As Form In Application.OpenForms
-            If f.Visible AndAlso f.GetType.Name = "DialogForm" Then
-                If fileName Is Nothing Then f.DialogResult = DialogResult.Cancel : Return True
-                Dim dialog As Object = f.GetType.GetField("owner", flags).GetValue(f)
-                CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = fileName
-                Click(CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button))
-                Return True
-            End If
-        Next
-        Return False
+        Dim f As Form = OpenForm(GetType(CommonDialog).GetNestedType("DialogForm", flags))
+        If f Is Nothing Then Return False
+        If fileName Is Nothing Then f.DialogResult = DialogResult.Cancel : Return True
+        Dim dialog As Object = f.GetType.GetField("owner", flags).GetValue(f)
+        CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = fileName
+        Click(CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button))
+        Return True
     End Function
 
     <Theory>
